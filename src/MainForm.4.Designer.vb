@@ -1,0 +1,69 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+#Region "Windows Form-Designer generierter Code"
+
+    Public WithEvents CmdTest As System.Windows.Forms.Button
+    Friend WithEvents Frame_File As System.Windows.Forms.GroupBox
+    Friend WithEvents DgvHH_Tb_RecordId As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DgvHH_Cb_IsStartPlayer As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DgvHH_Cb_IsSubstitude As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DgvHH_Tb_TricotNr As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DgvHH_Cb_IsCaptain As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DgvHH_Cb_IsKeeper As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DgvHH_Tb_Nachname As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DgvHH_Tb_Vorname As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DgvHH_Tb_Birthday As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DgvHH_Tb_Idnr As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DgvHH_Tb_Notes As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DgvGG_Tb_RecordId As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DgvGG_Cb_IsStartPlayer As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DgvGG_Cb_IsSubstitude As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DgvGG_Tb_TricotNr As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DgvGG_Cb_IsCaptain As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DgvGG_Cb_IsKeeper As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DgvGG_Tb_Nachname As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DgvGG_Tb_Vorname As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DgvGG_Tb_Birthday As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DgvGG_Tb_IDnr As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DgvGG_Tb_Notes As System.Windows.Forms.DataGridViewTextBoxColumn
+    Public WithEvents Lbl_Heim_Vereinsnummer As System.Windows.Forms.Label
+    Public WithEvents Txt_Heim_Vereinsnummer As MyTextBox
+    Public WithEvents Lbl_Heim_Kategorie As System.Windows.Forms.Label
+    Public WithEvents Txt_Heim_Kategorie As MyTextBox
+    Public WithEvents Lbl_Gast_Vereinsnummer As System.Windows.Forms.Label
+    Public WithEvents Txt_Gast_Vereinsnummer As MyTextBox
+    Public WithEvents Lbl_Gast_Kategorie As System.Windows.Forms.Label
+    Public WithEvents Txt_Gast_Kategorie As MyTextBox
+    Public WithEvents Txt_Einst_Heim_Vereinsnr As MyTextBox
+    Public WithEvents Lbl_Einst_Heim_Vereinsnr As System.Windows.Forms.Label
+    Public WithEvents Txt_Einst_Gast_Vereinsnr As MyTextBox
+    Public WithEvents Lbl_Einst_Gast_Vereinsnr As System.Windows.Forms.Label
+    Public WithEvents Txt_Einst_Heim_Kategorie As MyTextBox
+    Public WithEvents Lbl_Einst_Heim_Kategorie As System.Windows.Forms.Label
+    Public WithEvents Txt_Einst_Gast_Kategorie As MyTextBox
+    Public WithEvents Lbl_Einst_Gast_Kategorie As System.Windows.Forms.Label
+    Friend WithEvents Cb_Word_Team_Vereinsnr As System.Windows.Forms.CheckBox
+    Friend WithEvents Cb_Word_Team_Kategorie As System.Windows.Forms.CheckBox
+    Public WithEvents Cb_Einst_Altersprüfung As System.Windows.Forms.ComboBox
+    Public WithEvents LblComboAltersprüfung As System.Windows.Forms.Label
+    Public WithEvents LblStichtag As System.Windows.Forms.Label
+    Public WithEvents Txt_Einst_Stichtag As MyTextBox
+    Public WithEvents LblKategorie As System.Windows.Forms.Label
+    Public WithEvents Txt_Einst_Kategorie As MyTextBox
+    Friend WithEvents MenDatei_Trenner_2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenImportTeamData As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents Cb_Einst_MarkGoalie As System.Windows.Forms.ComboBox
+    Public WithEvents LblComboGoalie As System.Windows.Forms.Label
+    Public WithEvents Txt_Heim_Trainer_Nachname As MyTextBox
+    Public WithEvents Txt_Heim_Betreuer_Nachname As MyTextBox
+    Public WithEvents Txt_Gast_Trainer_Nachname As MyTextBox
+    Public WithEvents Txt_Gast_Betreuer_Nachname As MyTextBox
+    Friend WithEvents IntRecordIdDataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents BlnIsStartPlayerDataGridViewCheckBoxColumn1 As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents BlnIsSubstitudeDataGridViewCheckBoxColumn1 As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents BlnIsCaptainDataGridViewCheckBoxColumn1 As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents BlnIsKeeperDataGridViewCheckBoxColumn1 As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents StrBirthdayDataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+#End Region
+End Class
