@@ -549,7 +549,7 @@ L0:
         Dim objPlayer As ClsXmlSpieler
 
         For intCnt As Int32 = 1 To objTeam.PlayerCount
-            objPlayer = objTeam.ListItem(intCnt - 1)
+            objPlayer = objTeam(intCnt - 1)
             If Not objPlayer Is Nothing Then
                 If objPlayer.IsStartPlayer Then
                     listStarter.Add(objPlayer)
@@ -570,7 +570,7 @@ L0:
         ' List position i goes to slot i, so slots stay contiguous. A Nothing entry leaves its
         ' slot unwritten.
         For intCnt As Int32 = 1 To intAnz
-            objPlayer = listStarter.ListItem(intCnt - 1)
+            objPlayer = listStarter(intCnt - 1)
             If Not objPlayer Is Nothing Then
                 If Not SetSpieler(mForm.Cb_Einst_Spielernamen.SelectedIndex, mForm.Cb_Einst_MarkCaptain.SelectedIndex, mForm.Cb_Einst_MarkGoalie.SelectedIndex, xmlWord.UseSpieler, strPrefix & "_Spieler", intCnt, objPlayer) Then
                     Return False
@@ -589,7 +589,7 @@ L0:
 
         Dim listReserve As New ClsSpielerliste
         For intCnt As Int32 = 1 To objTeam.PlayerCount
-            objPlayer = objTeam.ListItem(intCnt - 1)
+            objPlayer = objTeam(intCnt - 1)
             If Not objPlayer Is Nothing Then
                 If objPlayer.IsSubstitude Then
                     listReserve.Add(objPlayer)
@@ -611,7 +611,7 @@ L0:
         End If
 
         For intCnt As Int32 = 1 To intAnz
-            objPlayer = listReserve.ListItem(intCnt - 1)
+            objPlayer = listReserve(intCnt - 1)
             If Not objPlayer Is Nothing Then
                 If Not SetSpieler(mForm.Cb_Einst_Spielernamen.SelectedIndex, mForm.Cb_Einst_MarkCaptain.SelectedIndex, mForm.Cb_Einst_MarkGoalie.SelectedIndex, xmlWord.UseReserve, strPrefix & "_Reserve", intCnt, objPlayer) Then
                     Return False

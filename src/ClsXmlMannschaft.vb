@@ -75,7 +75,7 @@ Friend Class ClsXmlMannschaft
     ''' </summary>
     Default Public ReadOnly Property Spieler(ByVal idx As Integer) As ClsXmlSpieler
         Get
-            Return mobjSpielerliste.Spieler(idx)
+            Return mobjSpielerliste.Player(idx)
         End Get
     End Property 'Spieler(ByVal idx As Integer) As clsXmlSpieler
 
@@ -360,7 +360,7 @@ Friend Class ClsXmlMannschaft
         ' would work on the discarded list.
         UpdateSpielerliste(dgv)
         ' Geburtsdatum der Spieler überprüfen
-        If eAltersprüfung <> libDefinition.EnAltersPrüfung.C_CB_IDX_ALTER_NO_CHECK Then mobjSpielerliste.CheckBirthday(eAltersprüfung, dtStichtag)
+        If eAltersprüfung <> libDefinition.EnAltersPrüfung.C_CB_IDX_KEINE_ALTERSPRÜFUNG Then mobjSpielerliste.CheckBirthday(eAltersprüfung, dtStichtag)
     End Sub 'UpdateData()
 
     ''' <summary>
@@ -455,8 +455,8 @@ Friend Class ClsXmlMannschaft
                 For idx As Integer = 0 To .PlayerCount - 1
                     ' Nothing entries are skipped, so the file can hold fewer SPIELER elements
                     ' than PlayerCount.
-                    If .Spieler(idx) IsNot Nothing Then
-                        With .Spieler(idx)
+                    If .Player(idx) IsNot Nothing Then
+                        With .Player(idx)
                             Dim objSpielerNode As XmlElement = objXMLDoc.CreateElement("SPIELER")
                             objSpielerNode.SetAttribute("RECID", .RecordId.ToString(Globalization.CultureInfo.CurrentCulture))
                             ' Boolean.ToString ignores the culture and always yields "True" or

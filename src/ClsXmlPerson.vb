@@ -22,7 +22,7 @@ Friend Class ClsXmlPerson
     Public Sub SplittedName(ByRef strName As String, ByVal nameNotation As libDefinition.EnFormatName)
         Dim strTemp As String = strName
         Select Case nameNotation
-            Case libDefinition.EnFormatName.C_CB_IDX_NAME_NACHNAME_FIRST
+            Case libDefinition.EnFormatName.C_CB_IDX_NAME_SUR_FIRST
                 Dim idxTemp As Integer
                 idxTemp = strTemp.IndexOf(",")
                 If idxTemp = -1 Then
@@ -72,7 +72,7 @@ Friend Class ClsXmlPerson
     ''' </summary>
     Friend Function Name(ByVal Notation As libDefinition.EnFormatName) As String
         Dim strName As String
-        If Notation = libDefinition.EnFormatName.C_CB_IDX_NAME_NACHNAME_FIRST Then
+        If Notation = libDefinition.EnFormatName.C_CB_IDX_NAME_SUR_FIRST Then
             strName = Nachname
             If Vorname.Length > 0 Then strName += ", " & Vorname
         Else

@@ -327,60 +327,108 @@ Partial Friend Class MainForm
     End Function
 
     Public Sub MenLoad_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenLoad.Click
-        Dim strMsg As String
-
         blnInit = True
 
+        ' On success, strFileTeamH or strFileTeamG holds the file just chosen and becomes the
+        ' default for the next load.
         If SSTab.SelectedIndex = 1 Then
-            If Not DgvIsEmpty(DataGridView_Heim) Then
-                ' More than two tabs means both teams are shown, so the message names the home
-                ' team explicitly.
-                If SSTab.TabCount > 2 Then
-                    strMsg = "Die Spielerliste der Heimmannschaft ist nicht leer. "
-                Else
-                    strMsg = "Die Spielerliste ist nicht leer. "
-                End If
-                strMsg = strMsg & vbCrLf & "Soll die Spielerliste überschrieben werden?"
-                If MessageBox.Show(strMsg, "Lade Heimmannschaft...", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.No Then
-                    MessageBox.Show("Ladevorgang wird nicht ausgeführt.", "Abbruch")
-                    Exit Sub
-                End If
-            End If
-
-            ' On success, strFileTeamH holds the file just chosen and becomes the default for the
-            ' next load.
-            If LoadTeam(mXmlHeim, strFileTeamH) Then
-
-                ' Kopfdaten aus mXmlmXmlHeim(MannschaftHeim)-Objekt übertragen
-                With mXmlHeim
-                    .LoadVerein(Txt_Heim_Verein, Txt_Heim_Vereinsnummer, Txt_Heim_Kategorie)
-                    .LoadTrainer(Txt_Heim_Trainer_Vorname, Txt_Heim_Trainer_Nachname, Txt_Heim_Trainer_Strasse, Txt_Heim_Trainer_PLZ, Txt_Heim_Trainer_Ort)
-                    .LoadBetreuer(Txt_Heim_Betreuer_Vorname, Txt_Heim_Betreuer_Nachname, Txt_Heim_Betreuer_Strasse, Txt_Heim_Betreuer_PLZ, Txt_Heim_Betreuer_Ort)
-                    Call .LoadSpielerliste(DataGridView_Heim)
-                End With
-            End If
-
+            If MayOverwrite() AndAlso LoadTeam(mXmlHeim, strFileTeamH) Then ShowTeam()
         ElseIf SSTab.SelectedIndex = 2 Then
-            If Not DgvIsEmpty(DataGridView_Gast) Then
-                strMsg = "Die Spielerliste der Gastmannschaft ist nicht leer. " & vbCrLf &
-                 "Soll die Spielerliste überschrieben werden?"
-                If MessageBox.Show(strMsg, "Lade Gastmannschaft...", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.No Then
-                    MessageBox.Show("Ladevorgang wird nicht ausgeführt.", "Abbruch")
-                    Exit Sub
-                End If
+            If MayOverwrite() AndAlso LoadTeam(mXmlGast, strFileTeamG) Then ShowTeam()
+        End If
+        blnInit = False
+    End Sub
+
+    ''' <summary>
+    ''' Asks before the player list of the selected team tab is overwritten; True when it may be.
+    ''' </summary>
+    Private Function MayOverwrite() As Boolean
+        Dim strMsg As String
+
+        If SSTab.SelectedIndex = 1 Then
+            If DgvIsEmpty(DataGridView_Heim) Then Return True
+            ' More than two tabs means both teams are shown, so the message names the home
+            ' team explicitly.
+            If SSTab.TabCount > 2 Then
+                strMsg = "Die Spielerliste der Heimmannschaft ist nicht leer. "
+            Else
+                strMsg = "Die Spielerliste ist nicht leer. "
             End If
-
-            If LoadTeam(mXmlGast, strFileTeamG) Then
-
-                ' Kopfdaten aus mXmlmXmlGast(MannschaftGast)-Objekt übertragen
-                With mXmlGast
-                    .LoadVerein(Txt_Gast_Verein, Txt_Gast_Vereinsnummer, Txt_Gast_Kategorie)
-                    .LoadTrainer(Txt_Gast_Trainer_Vorname, Txt_Gast_Trainer_Nachname, Txt_Gast_Trainer_Strasse, Txt_Gast_Trainer_PLZ, Txt_Gast_Trainer_Ort)
-                    .LoadBetreuer(Txt_Gast_Betreuer_Vorname, Txt_Gast_Betreuer_Nachname, Txt_Gast_Betreuer_Strasse, Txt_Gast_Betreuer_PLZ, Txt_Gast_Betreuer_Ort)
-                    Call .LoadSpielerliste(DataGridView_Gast)
-                End With
+            strMsg = strMsg & vbCrLf & "Soll die Spielerliste überschrieben werden?"
+            If MessageBox.Show(strMsg, "Lade Heimmannschaft...", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.No Then
+                MessageBox.Show("Ladevorgang wird nicht ausgeführt.", "Abbruch")
+                Return False
+            End If
+        Else
+            If DgvIsEmpty(DataGridView_Gast) Then Return True
+            strMsg = "Die Spielerliste der Gastmannschaft ist nicht leer. " & vbCrLf &
+             "Soll die Spielerliste überschrieben werden?"
+            If MessageBox.Show(strMsg, "Lade Gastmannschaft...", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.No Then
+                MessageBox.Show("Ladevorgang wird nicht ausgeführt.", "Abbruch")
+                Return False
             End If
         End If
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Shows the team of the selected tab (1 home or the only team, 2 guest) in its controls.
+    ''' </summary>
+    Private Sub ShowTeam()
+        If SSTab.SelectedIndex = 1 Then
+            ' Kopfdaten aus mXmlmXmlHeim(MannschaftHeim)-Objekt übertragen
+            With mXmlHeim
+                .LoadVerein(Txt_Heim_Verein, Txt_Heim_Vereinsnummer, Txt_Heim_Kategorie)
+                .LoadTrainer(Txt_Heim_Trainer_Vorname, Txt_Heim_Trainer_Nachname, Txt_Heim_Trainer_Strasse, Txt_Heim_Trainer_PLZ, Txt_Heim_Trainer_Ort)
+                .LoadBetreuer(Txt_Heim_Betreuer_Vorname, Txt_Heim_Betreuer_Nachname, Txt_Heim_Betreuer_Strasse, Txt_Heim_Betreuer_PLZ, Txt_Heim_Betreuer_Ort)
+                Call .LoadSpielerliste(DataGridView_Heim)
+            End With
+        Else
+            ' Kopfdaten aus mXmlmXmlGast(MannschaftGast)-Objekt übertragen
+            With mXmlGast
+                .LoadVerein(Txt_Gast_Verein, Txt_Gast_Vereinsnummer, Txt_Gast_Kategorie)
+                .LoadTrainer(Txt_Gast_Trainer_Vorname, Txt_Gast_Trainer_Nachname, Txt_Gast_Trainer_Strasse, Txt_Gast_Trainer_PLZ, Txt_Gast_Trainer_Ort)
+                .LoadBetreuer(Txt_Gast_Betreuer_Vorname, Txt_Gast_Betreuer_Nachname, Txt_Gast_Betreuer_Strasse, Txt_Gast_Betreuer_PLZ, Txt_Gast_Betreuer_Ort)
+                Call .LoadSpielerliste(DataGridView_Gast)
+            End With
+        End If
+    End Sub
+
+    Private Sub MenImportTeamData_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenImportTeamData.Click
+        If (SSTab.SelectedIndex <> 1 AndAlso SSTab.SelectedIndex <> 2) OrElse Not MayOverwrite() Then Exit Sub
+
+        Using dlgOpenFile As New OpenFileDialog
+            With dlgOpenFile
+                .Title = "Mannschaftsdaten importieren"
+                If Cb_Einst_Filetype.SelectedIndex = EnFileType.C_CB_IDX_EXCEL Then
+                    .Filter = C_FILETYPE_EXCEL_FILTER
+                Else
+                    .Filter = C_FILETYPE_WORD_FILTER
+                End If
+                If .ShowDialog <> System.Windows.Forms.DialogResult.OK OrElse .FileName.Length = 0 Then Exit Sub
+                ImportTeamData(.FileName)
+            End With
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Reads the team of the selected tab back from a filled form and, on success, shows it.
+    ''' </summary>
+    Private Sub ImportTeamData(ByVal strFile As String)
+        Dim blnHeim As Boolean = (SSTab.SelectedIndex = 1)
+        Dim objTeam As ClsXmlMannschaft = If(blnHeim, mXmlHeim, mXmlGast)
+        Dim blnOk As Boolean
+
+        blnInit = True
+        Call UpdateControlData()
+        If Cb_Einst_Filetype.SelectedIndex = EnFileType.C_CB_IDX_EXCEL Then
+            blnOk = New ClsExcel().ImportTeam(strFile, If(blnHeim, mXml.Excel.CoordTeam_Heim, mXml.Excel.CoordTeam_Gast), objTeam, Me)
+        Else
+            ' The bookmark prefix is the one FillDoc uses: none for one team, _H and _G for two.
+            Dim strPrefix As String = If(LibCvtToInt(Txt_Einst_TeamCount.Text) = 1, "", If(blnHeim, "_H", "_G"))
+            blnOk = New ClsWord().ImportTeam(strFile, strPrefix, mXml.Word, objTeam, Me)
+        End If
+        If blnOk Then ShowTeam()
         blnInit = False
     End Sub
 

@@ -459,7 +459,7 @@ Partial Friend Class MainForm
 		
 		' CONTROL message
 		
-		If Cb_Einst_Filetype.SelectedIndex = FiletypeIndex.xlsx Then
+		If Cb_Einst_Filetype.SelectedIndex = EnFileType.C_CB_IDX_EXCEL Then
 			stsb = TestExcelSheet()
 		Else
 			stsb = TestWordDoc

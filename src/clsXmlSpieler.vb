@@ -255,7 +255,7 @@ Friend Class ClsXmlSpieler
         Dim dgr As DialogResult = DialogResult.OK
         Dim dBirthday As Date = Nothing
         Select Case enChkOption
-        Case libDefinition.EnAltersPrüfung.NONE 'keine Prüfung
+        Case libDefinition.EnAltersPrüfung.C_CB_IDX_KEINE_ALTERSPRÜFUNG 'keine Prüfung
             Return dgr
         End Select
         ' A Nothing birthday throws here. Only an empty string gets the message.

@@ -5,13 +5,13 @@ Imports System.Drawing.Printing
 Module libPaths
 
     ''' <summary>
-    ''' Returns the text before the last backslash, e.g. "C:\App\bin" gives "C:\App". The input must
-    ''' contain a backslash.
+    ''' Returns the text before the last directory separator, e.g. "C:\App\bin" gives "C:\App". The
+    ''' input must contain one.
     ''' </summary>
     Public Function LibRootDirName(ByRef strFullName As String) As String
         Dim firstindex As Integer
 
-        firstindex = strFullName.LastIndexOf("\", StringComparison.CurrentCulture)
+        firstindex = strFullName.LastIndexOf(Path.DirectorySeparatorChar)
         Return strFullName.Substring(0, firstindex)
     End Function
 

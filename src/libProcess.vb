@@ -9,13 +9,12 @@ Module libProcess
     Public Sub ReleaseComObject(ByRef objAppl As Object)
         If Not objAppl Is Nothing Then
             Try
-                Runtime.InteropServices.Marshal.FinalReleaseComObject(objAppl)
+                If Marshal.IsComObject(objAppl) Then Marshal.FinalReleaseComObject(objAppl)
             Finally
                 objAppl = Nothing
                 ' Collecting and waiting for finalizers frees released wrappers before returning.
                 System.GC.Collect()
                 System.GC.WaitForPendingFinalizers()
-                System.GC.WaitForFullGCComplete()
             End Try
         End If
     End Sub
