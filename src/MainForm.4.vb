@@ -283,8 +283,13 @@ Partial Friend Class MainForm
             Exit Sub
         End If
 
-        ' The file is opened with the program registered for its type.
-        Call Process.Start(tmpPath)
+        ' The file is opened with the program registered for its type. Mono hands no document path
+        ' to the desktop's opener, so outside Windows the opener (xdg-open) is started directly.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Call Process.Start("xdg-open", """" & tmpPath & """")
+        Else
+            Call Process.Start(tmpPath)
+        End If
     End Sub
 
     ''' <summary>

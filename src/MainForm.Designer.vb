@@ -980,7 +980,7 @@ Partial Class MainForm
         Me.Lbl_Word_Textmarken.Location = New System.Drawing.Point(10, 206)
         Me.Lbl_Word_Textmarken.Name = "Lbl_Word_Textmarken"
         Me.Lbl_Word_Textmarken.Size = New System.Drawing.Size(504, 86)
-        Me.Lbl_Word_Textmarken.Text = "Textmarken der Vorlage, bei zwei Mannschaften mit _H bzw. _G davor:" & vbCrLf & "_Mannschaft, _Vereinsnr, _Kategorie" & vbCrLf & "_Trainer_Name, _Trainer_Strasse, _Trainer_Plz, _Trainer_Ort (ebenso _Betreuer_...)" & vbCrLf & "_Spieler01_Nr, _Spieler01_Name, _Spieler01_Geb, _Spieler01_Pass, _Spieler01_Bem (ebenso _Reserve01_...)"
+        Me.Lbl_Word_Textmarken.Text = "Textmarken der Vorlage (bei zwei Mannschaften mit _H bzw. _G davor):" & vbCrLf & "_Mannschaft, _Vereinsnr, _Kategorie" & vbCrLf & "_Trainer_Name, _Trainer_Strasse, _Trainer_Plz, _Trainer_Ort (ebenso _Betreuer_...)" & vbCrLf & "_Spieler01_Nr, _Spieler01_Name, _Spieler01_Geb, _Spieler01_Pass, _Spieler01_Bem" & vbCrLf & "(ebenso _Reserve01_...; 01, 02, ... ist die laufende Nummer)"
         Me.Lbl_Heim_Verein.Location = New System.Drawing.Point(8, 13)
         Me.Lbl_Heim_Verein.Name = "Lbl_Heim_Verein"
         Me.Lbl_Heim_Verein.Size = New System.Drawing.Size(50, 17)
@@ -1089,7 +1089,8 @@ Partial Class MainForm
         Me.DgvH_Tb_RecordId.DataPropertyName = "RecordId"
         Me.DgvH_Tb_RecordId.HeaderText = "Id"
         Me.DgvH_Tb_RecordId.Name = "DgvH_Tb_RecordId"
-        Me.DgvH_Tb_RecordId.Visible = False
+        Me.DgvH_Tb_RecordId.ReadOnly = True
+        Me.DgvH_Tb_RecordId.Width = 30
         Me.DgvH_Cb_IsStartPlayer.DataPropertyName = "IsStartPlayer"
         Me.DgvH_Cb_IsStartPlayer.HeaderText = "Spieler"
         Me.DgvH_Cb_IsStartPlayer.Name = "DgvH_Cb_IsStartPlayer"
@@ -1242,7 +1243,8 @@ Partial Class MainForm
         Me.DgvG_Tb_RecordId.DataPropertyName = "RecordId"
         Me.DgvG_Tb_RecordId.HeaderText = "Id"
         Me.DgvG_Tb_RecordId.Name = "DgvG_Tb_RecordId"
-        Me.DgvG_Tb_RecordId.Visible = False
+        Me.DgvG_Tb_RecordId.ReadOnly = True
+        Me.DgvG_Tb_RecordId.Width = 30
         Me.DgvG_Cb_IsStartPlayer.DataPropertyName = "IsStartPlayer"
         Me.DgvG_Cb_IsStartPlayer.HeaderText = "Spieler"
         Me.DgvG_Cb_IsStartPlayer.Name = "DgvG_Cb_IsStartPlayer"
@@ -1323,5 +1325,6 @@ Partial Class MainForm
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub
+
 
 End Class
