@@ -1325,6 +1325,4 @@ Partial Class MainForm
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub
-
-
 End Class

@@ -36,7 +36,7 @@ Friend Class FrmPwChange
 		Else
 			PwOkay = True
 			mobjAll.Password = txtPasswordNew.Text
-			Me.Hide()
+			Me.DialogResult = DialogResult.OK
 			Return
 		End If
 		' After any failed check all three fields are emptied and input restarts at the old

@@ -28,7 +28,7 @@ Friend Class FrmPwInput
 		' Exact, case-sensitive comparison with the stored ClsAll password.
 		If txtPassword.Text = mobjAll.Password Then
 			PwOkay = True
-			Me.Hide()
+			Me.DialogResult = DialogResult.OK
 		Else
 			MessageBox.Show("Ungültiges Kennwort. Bitte versuchen Sie es noch einmal!", "Anmeldung")
 			' A wrong entry keeps the dialog open for another try and leaves PwOkay unchanged.
