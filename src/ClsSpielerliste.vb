@@ -131,10 +131,15 @@ Class ClsSpielerliste
         With dgv
             .Enabled = False
             .SuspendLayout()
-            .Rows.Clear()
+            ' The rows are cleared through the bound list, and the new-entry row is off while the
+            ' players are added: Mono's grid neither empties the list on Rows.Clear nor takes new
+            ' items while that row is shown.
+            .AllowUserToAddRows = False
+            CType(.DataSource, BindingSource).Clear()
             For recIdx As Integer = 0 To mListPlayer.Count - 1
                 DgvAddLine(dgv, CType(mListPlayer(recIdx), ClsXmlSpieler))
             Next
+            .AllowUserToAddRows = True
             .ResumeLayout()
             .Enabled = True
         End With

@@ -220,6 +220,7 @@ Partial Friend Class MainForm
 	
 	Private Sub CheckPassword()
 		' check password
+		FrmPwInput.PwOkay = False
 		FrmPwInput.ShowDialog(Me)
 	End Sub
 	

@@ -25,4 +25,100 @@ Module TestSupport
         Application.DoEvents()
         Return frm
     End Function
+
+    ''' <summary>
+    ''' Calls the Private method name of obj with args; without such a method, returns the value of
+    ''' its field or property name.
+    ''' </summary>
+    Function CallPrivate(obj As Object, name As String, ParamArray args() As Object) As Object
+        Const flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or
+            Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
+        Dim t As Type = obj.GetType()
+        Dim mi As Reflection.MethodInfo = t.GetMethod(name, flags)
+        If mi IsNot Nothing Then
+            Try
+                Return mi.Invoke(obj, args)
+            Catch ex As Reflection.TargetInvocationException
+                Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+            End Try
+        End If
+        Dim fi As Reflection.FieldInfo = t.GetField(name, flags)
+        If fi IsNot Nothing Then Return fi.GetValue(obj)
+        Return t.GetProperty(name, flags).GetValue(obj, Nothing)
+    End Function
+
+    ''' <summary>
+    ''' Runs action while a timer answers the modal windows it opens, so no test waits for ever: a
+    ''' message box is closed with boxAnswer, any other dialog is handed to the next of dialogSteps
+    ''' (and cancelled once none is left). Returns the captions of the message boxes in order.
+    ''' </summary>
+    Function AnswerModals(action As Action, boxAnswer As DialogResult, ParamArray dialogSteps() As Action(Of Form)) As List(Of String)
+        Dim lstBoxes As New List(Of String)
+        Dim intStep As Integer = 0
+        Dim blnBusy As Boolean = False
+        Dim exStep As Exception = Nothing
+        Using tmr As New Timer With {.Interval = 100}
+            AddHandler tmr.Tick,
+                Sub()
+                    Dim lstModal As List(Of Form) = Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.Modal).ToList()
+                    Dim frmBox As Form = lstModal.FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                    If frmBox IsNot Nothing Then
+                        lstBoxes.Add(frmBox.Text)
+                        frmBox.DialogResult = boxAnswer
+                    ElseIf lstModal.Count > 0 AndAlso Not blnBusy Then
+                        ' Mono fires no tick while one runs, so the step runs later from the
+                        ' message queue, where a box it opens can still be answered.
+                        Dim frmDlg As Form = lstModal.Last()
+                        blnBusy = True
+                        frmDlg.BeginInvoke(
+                            Sub()
+                                Try
+                                    If intStep < dialogSteps.Length AndAlso exStep Is Nothing Then
+                                        intStep += 1
+                                        dialogSteps(intStep - 1)(frmDlg)
+                                    Else
+                                        frmDlg.DialogResult = DialogResult.Cancel
+                                    End If
+                                Catch ex As Exception
+                                    exStep = ex
+                                End Try
+                                blnBusy = False
+                            End Sub)
+                    End If
+                End Sub
+            tmr.Start()
+            action()
+        End Using
+        If exStep IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(exStep).Throw()
+        Return lstBoxes
+    End Function
+
+    ''' <summary>
+    ''' Adds players to a team grid's list, as if typed in. Mono's grid fails when an item reaches
+    ''' its list while the new-entry row is shown, so that row is off meanwhile.
+    ''' </summary>
+    Sub AddPlayers(dgv As DataGridView, ParamArray players() As Spielerliste.ClsXmlSpieler)
+        dgv.AllowUserToAddRows = False
+        For Each objPlayer As Spielerliste.ClsXmlSpieler In players
+            CType(dgv.DataSource, BindingSource).Add(objPlayer)
+        Next
+        dgv.AllowUserToAddRows = True
+    End Sub
 End Module
+
+''' <summary>
+''' A test class that inherits this runs under German culture, as the program's users do: dates are
+''' typed and shown as dd.MM.yyyy.
+''' </summary>
+Public MustInherit Class GermanCultureTest
+    Implements IDisposable
+    Private ReadOnly mCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
+    Protected Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Threading.Thread.CurrentThread.CurrentCulture = mCulture
+    End Sub
+End Class
