@@ -140,6 +140,9 @@ Class ClsSpielerliste
                 DgvAddLine(dgv, CType(mListPlayer(recIdx), ClsXmlSpieler))
             Next
             .AllowUserToAddRows = True
+            ' The grid then builds its rows anew from the list: after a new row the user had
+            ' entered, Mono's grid would leave a player out.
+            CType(.DataSource, BindingSource).ResetBindings(False)
             .ResumeLayout()
             .Enabled = True
         End With

@@ -388,6 +388,8 @@ L0:
                     blnName_Bolded = True
             End Select
         End If
+        ' The keeper sign at the number, as MaskedTricotNumber writes it for Excel.
+        If dataSpieler.IsKeeper AndAlso markGoalie = EnMarkGoalie.SIGN_TRICOTNR Then strTricotnr &= If(dataSpieler.IsStartPlayer, "[Tw]", "[Etw]")
 
         If spieler.UseTricotNr Then
             ' Bold applies to the number as well as the name. Underline only applies to the name.
@@ -582,7 +584,7 @@ L0:
         ' hold no leftover template text.
         intAnz = LibCvtToInt(mForm.Txt_Einst_AnzReserve.Text)
         For intCnt As Int32 = 1 To intAnz
-            If Not ClearSpieler(xmlWord.UseSpieler, strPrefix & "_Reserve", intCnt) Then
+            If Not ClearSpieler(xmlWord.UseReserve, strPrefix & "_Reserve", intCnt) Then
                 Return False
             End If
         Next

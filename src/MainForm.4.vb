@@ -215,9 +215,9 @@ Partial Friend Class MainForm
             MenLoad_Control.Enabled = False
             MenSaveAs_Control.Enabled = False
             MenChangePw.Enabled = False
-            ' Read as (Excel AndAlso home frame visible) OrElse Word frame visible. Either frame
-            ' being shown enables printing.
-            If ((Cb_Einst_Filetype.SelectedIndex = 0) AndAlso Frame_Excel_Einst_Heim.Visible) OrElse Frame_Word_Einst_Mannschaft.Visible Then
+            ' A template that UpdateFile found, with its Excel or Word settings shown, enables
+            ' printing.
+            If TemplateExists() Then
                 CmdPrint.Enabled = True
             Else
                 CmdPrint.Enabled = False
@@ -437,6 +437,15 @@ Partial Friend Class MainForm
         blnInit = False
     End Sub
 
+    ''' <summary>
+    ''' True when the template named on the settings tab exists: then UpdateFile shows its Excel or
+    ''' Word settings. The frames' Visible can't tell, as it reads False while their tab page or the
+    ''' form is hidden.
+    ''' </summary>
+    Private Function TemplateExists() As Boolean
+        Return File.Exists(LibAbsPath(Txt_Einst_Filename.Text))
+    End Function
+
     Private Sub UpdateGUI()
 
         ' The team count is clamped to 1..2 and written back to the text box. For example, "0"
@@ -464,9 +473,9 @@ Partial Friend Class MainForm
             End If
         Else
             If Cb_Einst_Filetype.SelectedIndex = 0 Then
-                ' In Excel mode the guest frame follows the visibility of the home frame. In Word
-                ' mode it is left unchanged.
-                Frame_Excel_Einst_Gast.Visible = Frame_Excel_Einst_Heim.Visible
+                ' In Excel mode the guest frame is shown, as the home frame is, when the template
+                ' exists. In Word mode it is left unchanged.
+                Frame_Excel_Einst_Gast.Visible = TemplateExists()
             End If
 
             SSTab.TabPages(1).Text = "Heim"

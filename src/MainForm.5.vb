@@ -323,9 +323,8 @@ Partial Friend Class MainForm
 			MenSaveAs.Enabled = True
 			MenImportTeamData.Enabled = True
 			MenChangePw.Enabled = False
-			' Printing needs either the Excel type (index 0) with the home frame shown, or the
-			' Word team frame shown.
-			If (Cb_Einst_Filetype.SelectedIndex = 0 AndAlso Frame_Excel_Einst_Heim.Visible = True) OrElse Frame_Word_Einst_Mannschaft.Visible = True Then
+			' Printing needs a template that UpdateFile found, with its Excel or Word settings shown.
+			If TemplateExists() Then
 				CmdPrint.Enabled = True
 			Else
 				CmdPrint.Enabled = False

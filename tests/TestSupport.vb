@@ -122,3 +122,75 @@ Public MustInherit Class GermanCultureTest
         Threading.Thread.CurrentThread.CurrentCulture = mCulture
     End Sub
 End Class
+
+''' <summary>
+''' The Excel and Word jobs: templates in a folder of their own, chosen on the settings tab as a
+''' user chooses them, players as typed into a team grid, and Prüfen and Drucken with their
+''' message boxes answered OK.
+''' </summary>
+Module OfficeSupport
+    Function NewTemplateFolder() As String
+        Dim strDir As String = Path.Combine(Path.GetTempPath(), "spl-tpl-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(strDir)
+        Return strDir
+    End Function
+
+    ''' <summary>
+    ''' A shown MainForm with the template chosen: an .xlsx by typing its name and leaving the box
+    ''' (the sheet list fills), a .docx by typing its name and choosing "Word-Datei". Then the team
+    ''' count is left, and 3 players and 2 substitutes are set.
+    ''' </summary>
+    Function ShowFormWithTemplate(strFile As String, intTeams As Integer) As Spielerliste.MainForm
+        Dim frm = ShowMainForm()
+        frm.Txt_Einst_Filename.Text = strFile
+        If strFile.EndsWith(".docx") Then
+            frm.Cb_Einst_Filetype.SelectedIndex = 1
+        Else
+            CallPrivate(frm, "Txt_Einst_Filename_Leave", frm, EventArgs.Empty)
+        End If
+        frm.Txt_Einst_TeamCount.Text = CStr(intTeams)
+        CallPrivate(frm, "Txt_Einst_TeamCount_Leave", frm, EventArgs.Empty)
+        frm.Txt_Einst_AnzSpieler.Text = "3"
+        frm.Txt_Einst_AnzReserve.Text = "2"
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' A player as a grid row holds one: a start player, or else a substitute.
+    ''' </summary>
+    Function Player(strNr As String, strVorname As String, strNachname As String, blnStart As Boolean,
+                    Optional blnCaptain As Boolean = False, Optional blnKeeper As Boolean = False,
+                    Optional strBirthday As String = "") As Spielerliste.ClsXmlSpieler
+        Return New Spielerliste.ClsXmlSpieler With {.TricotNr = strNr, .Vorname = strVorname, .Nachname = strNachname,
+            .IsStartPlayer = blnStart, .IsSubstitude = Not blnStart, .IsCaptain = blnCaptain, .IsKeeper = blnKeeper,
+            .Birthday = strBirthday, .IDnr = "", .Notes = ""}
+    End Function
+
+    ''' <summary>
+    ''' "Prüfen" without its closing message: the settings are taken over and the template checked.
+    ''' </summary>
+    Function CheckTemplate(frm As Spielerliste.MainForm) As (Status As Spielerliste.ClsStatusblock, Boxes As List(Of String))
+        Dim objStatus As Spielerliste.ClsStatusblock = Nothing
+        CallPrivate(frm, "UpdateControlData")
+        Dim lstBoxes = AnswerModals(Sub() objStatus = CallPrivate(frm, If(frm.Cb_Einst_Filetype.SelectedIndex = 0, "TestExcelSheet", "TestWordDoc")), DialogResult.OK)
+        Return (objStatus, lstBoxes)
+    End Function
+
+    ''' <summary>
+    ''' "Drucken", by default with the special password, so that the filled copy is saved. Returns
+    ''' what was printed and the captions of the message boxes.
+    ''' </summary>
+    Function PrintTeams(frm As Spielerliste.MainForm, Optional strPassword As String = "*abcde!") As (Printed As String, Boxes As List(Of String))
+        CType(CallPrivate(frm, "mobjAll"), Spielerliste.ClsAll).Password = strPassword
+        Dim objOut As TextWriter = Console.Out
+        Using swPrinted As New StringWriter
+            Console.SetOut(swPrinted)
+            Try
+                Dim lstBoxes = AnswerModals(Sub() CallPrivate(frm, "CmdPrint_Click", frm, EventArgs.Empty), DialogResult.OK)
+                Return (swPrinted.ToString(), lstBoxes)
+            Finally
+                Console.SetOut(objOut)
+            End Try
+        End Using
+    End Function
+End Module
