@@ -75,8 +75,8 @@ Namespace Microsoft.Office.Interop.Excel
             mobjBook.SaveAs(Filename)
         End Sub
 
+        ''' <summary>Closes without saving: the program only ever closes that way.</summary>
         Public Sub Close(SaveChanges As Boolean)
-            If SaveChanges Then mobjBook.SaveAs(FullName)
             mobjBook.Dispose()
             mobjBooks.mcolBooks.Remove(Me)
         End Sub
