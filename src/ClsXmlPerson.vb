@@ -29,10 +29,9 @@ Friend Class ClsXmlPerson
                     mstrVorname = ""
                     mstrNachname = strTemp
                 Else
-                    mstrNachname = LibLeft(strTemp, idxTemp)
-                    ' Text after the comma is kept as is, so "B, A" gives Vorname " A" with its
-                    ' leading space.
-                    mstrVorname = strTemp.Substring(idxTemp + 1)
+                    ' Both parts are trimmed, so "B, A" gives Nachname "B" and Vorname "A".
+                    mstrNachname = LibLeft(strTemp, idxTemp).Trim
+                    mstrVorname = strTemp.Substring(idxTemp + 1).Trim
                 End If
 
             Case libDefinition.EnFormatName.C_CB_IDX_NAME_FIRST_SUR

@@ -140,13 +140,13 @@ Friend Class ClsXmlSpieler
         myIdx = str.ToUpper.IndexOf("[TW]")
         If myIdx <> -1 Then
             mblnIsKeeper = True
-            str = str.Replace(str.Substring(myIdx, 4), "")
+            str = str.Replace(str.Substring(myIdx, 4), "").Trim
         End If
         myIdx = str.ToUpper.IndexOf("[ETW]")
         If myIdx <> -1 Then
             mblnIsKeeper = True
             mblnIsSubstitude = True
-            str = str.Replace(str.Substring(myIdx, 5), "")
+            str = str.Replace(str.Substring(myIdx, 5), "").Trim
         End If
         'name splitten
         Select Case nameNotation
@@ -167,8 +167,8 @@ Friend Class ClsXmlSpieler
                 mstrVorname = ""
                 mstrNachname = str
             Else
-                mstrNachname = LibLeft(str, myIdx)
-                mstrVorname = str.Substring(myIdx + 1)
+                mstrNachname = LibLeft(str, myIdx).Trim
+                mstrVorname = str.Substring(myIdx + 1).Trim
             End If
         End Select
     End Sub

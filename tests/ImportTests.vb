@@ -12,7 +12,7 @@ Public Class ImportTests
     ''' </summary>
     Private Shared Function Rows(dgv As DataGridView) As IEnumerable(Of String)
         Return dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).
-            Select(Function(r) String.Join("|", Enumerable.Range(0, 8).Select(Function(c) CStr(r.Cells(c).Value).Trim)))
+            Select(Function(r) String.Join("|", Enumerable.Range(0, 8).Select(Function(c) CStr(r.Cells(c).Value))))
     End Function
 
     <Fact>
@@ -65,7 +65,7 @@ Public Class ImportTests
 
         CallPrivate(frm, "ImportTeamData", strFile)
 
-        Assert.Equal({"SV Gast", "Eva", "Meier"}, {frm.Txt_Gast_Verein.Text, frm.Txt_Gast_Trainer_Vorname.Text.Trim, frm.Txt_Gast_Trainer_Nachname.Text})
+        Assert.Equal({"SV Gast", "Eva", "Meier"}, {frm.Txt_Gast_Verein.Text, frm.Txt_Gast_Trainer_Vorname.Text, frm.Txt_Gast_Trainer_Nachname.Text})
         Assert.Equal({"1|True|False|9|True|False|Gast|Gus", "2|True|False||False|True|Tor|Tim", "3|False|True|14|False|False|Bank|Ben"},
                      Rows(frm.DataGridView_Gast))
         Assert.Equal("", frm.Txt_Heim_Verein.Text)
