@@ -225,22 +225,19 @@ Public Class ClsIniFile
                         blnFoundSection = True
                     Else
                         ' Holen des ersten Zeichens; wenn [ dann fertig
+                        ' As in the other readers, an empty line does not end the section.
                         If Not String.IsNullOrEmpty(sItem) Then
                             If sItem.Substring(0, 1) = "[" And blnFoundSection Then
                                 blnFoundSection = False
                             End If
-                        Else
-                            ' Unlike the other readers, an empty line ends the section here, so
-                            ' items after a blank line inside a section are not found.
-                            blnFoundSection = False
                         End If
                     End If
 
                     If blnFoundSection Then
-                        ' The first line in the section whose upper-cased text starts with
-                        ' ItemName is taken, so a longer key that shares the prefix can match
-                        ' first.
-                        If sItem.StartsWith(ItemName.ToUpper(CultureInfo.CurrentCulture), StringComparison.CurrentCulture) Then
+                        ' The first line in the section whose key, the upper-cased text before
+                        ' the first "=", is ItemName is taken; a longer key that shares the
+                        ' prefix does not match.
+                        If sItem.Split("="c)(0) = ItemName.ToUpper(CultureInfo.CurrentCulture) Then
                             If String.IsNullOrEmpty(sSchluessel) Then
                                 ' This is the text after the first "=". With no "=", IndexOf
                                 ' returns -1, so the whole line is returned.
@@ -379,10 +376,9 @@ Public Class ClsIniFile
                         End If
                     End If
                     If blnFoundSection Then
-                        ' Matching is by prefix of the upper-cased line, so every line in the
-                        ' section that starts with ItemName is replaced. For example, "Farbe" also
-                        ' matches "Farbe2=...". A missing item is not added here.
-                        If sLine.StartsWith(ItemName.ToUpper(CultureInfo.CurrentCulture), StringComparison.CurrentCulture) Then
+                        ' Matching is by the upper-cased key before the first "=", so "Farbe"
+                        ' does not match "Farbe2=...". A missing item is not added here.
+                        If sLine.Split("="c)(0) = ItemName.Trim().ToUpper(CultureInfo.CurrentCulture) Then
                             If String.IsNullOrEmpty(sSchluessel) Then
                                 ' The rewritten line uses the trimmed ItemName as passed in, so
                                 ' the key's case in the file follows the caller.
@@ -546,7 +542,8 @@ Public Class ClsIniFile
     Public Function DelSection(SectionName As String) As Boolean
         Dim sLine As String
         Dim sNewEntry As String
-        Dim blnWriteLine As Boolean
+        ' Lines before the first header are kept.
+        Dim blnWriteLine As Boolean = True
         Dim blnFoundSection As Boolean
         Dim sOldLine As String
 
@@ -678,9 +675,9 @@ Public Class ClsIniFile
                         End If
                     End If
                     If blnFoundSection Then
-                        ' Every line in the section that starts with ItemName is removed, not only
-                        ' the first one.
-                        If sLine.StartsWith(ItemName.ToUpper(CultureInfo.CurrentCulture), StringComparison.CurrentCulture) Then
+                        ' Every line in the section whose key before the first "=" is ItemName
+                        ' is removed, not only the first one.
+                        If sLine.Split("="c)(0) = ItemName.ToUpper(CultureInfo.CurrentCulture) Then
                             blnDelEntry = False
                             blnDeletedSectionItem = True
                         End If

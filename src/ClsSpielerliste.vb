@@ -71,12 +71,12 @@ Class ClsSpielerliste
             .Notes = Player.Notes
         End With
 
-        ' An unknown record id appends the copy; a known id replaces the entry at its existing
-        ' position, so list order is kept.
+        ' An unknown record id appends the copy; a known id puts the copy in place of the entry at
+        ' its existing position, so list order is kept.
         If recIdx < 0 Then
             mListPlayer.Add(SpielerNr)
         Else
-            mListPlayer(recIdx) = Player
+            mListPlayer(recIdx) = SpielerNr
         End If
     End Sub
 

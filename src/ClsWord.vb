@@ -104,13 +104,13 @@ L0:
                         ' derived from the club name and the ".docx" extension.
                         strFileName = Path.Combine(LibCheckDir(LibAbsDir(mobjDoc.FullName)), strFileName)
 
-                        Dim blnSaveAlerts As Boolean = mAppWord.DisplayAlerts
+                        Dim lvlSaveAlerts As Word.WdAlertLevel = mAppWord.DisplayAlerts
                         ' Overwriting an existing output file must not stop the invisible Word
                         ' instance with a dialog. The previous alert level is restored right after
                         ' SaveAs.
                         mAppWord.DisplayAlerts = Word.WdAlertLevel.wdAlertsNone ' Warnungen zum Speichern nicht anzeigen
                         .SaveAs(strFileName)
-                        mAppWord.DisplayAlerts = blnSaveAlerts
+                        mAppWord.DisplayAlerts = lvlSaveAlerts
                     End If
                     ' The filled result was already written by SaveAs. Closing without saving
                     ' keeps the remaining edits out of any further write.
@@ -564,7 +564,7 @@ L0:
         ' The fill still counts as successful. For example, 13 starters and 11 slots fill slots 01
         ' to 11, and players 12 and 13 are dropped after the message.
         If listStarter.PlayerCount > intAnz Then
-            MessageBox.Show("Es können maximal " & intAnz & " Spieler gemeldet werden.", objTeam.Verein.Name)
+            MessageBox.Show("Es können maximal " & intAnz & " Spieler gemeldet werden.", objTeam.Verein?.Name)
         Else
             intAnz = listStarter.PlayerCount
         End If
@@ -604,9 +604,9 @@ L0:
             ' A reserve count of 0 means the template has no reserve rows, so the message says
             ' that no reserves are used at all.
             If intAnz = 0 Then
-                MessageBox.Show("Es werden keine Reservespieler berücksichtigt.", objTeam.Verein.Name)
+                MessageBox.Show("Es werden keine Reservespieler berücksichtigt.", objTeam.Verein?.Name)
             Else
-                MessageBox.Show("Es können maximal " & intAnz & " Reservespieler gemeldet werden.", objTeam.Verein.Name)
+                MessageBox.Show("Es können maximal " & intAnz & " Reservespieler gemeldet werden.", objTeam.Verein?.Name)
             End If
         Else
             intAnz = listReserve.PlayerCount
@@ -658,14 +658,20 @@ L0:
                         ByRef xmlWord As ClsXmlWord, ByRef dataTeam As ClsXmlMannschaft, _
                         ByRef mForm As MainForm) As Boolean
 
+        ' A document that fails to open or to be read is closed as well.
         If Not OpenDocument(strFile) Then
+            CloseDocument(False, False, "")
             Return False
         End If
 
-        Dim blnReturn As Boolean = ImportTeamData(mForm, strPrefix, xmlWord, dataTeam)
-        ' Closes without printing or saving. This also quits Word, so nothing is left open after
-        ' an import.
-        CloseDocument(False, False, "")
+        Dim blnReturn As Boolean
+        Try
+            blnReturn = ImportTeamData(mForm, strPrefix, xmlWord, dataTeam)
+        Finally
+            ' Closes without printing or saving. This also quits Word, so nothing is left open after
+            ' an import.
+            CloseDocument(False, False, "")
+        End Try
 
         Return blnReturn
     End Function

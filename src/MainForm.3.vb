@@ -48,15 +48,16 @@ Partial Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Expects a grid bound to a BindingSource and a current row. blnInit stays True during the
-    ''' removal so that handlers checking it ignore any events raised meanwhile.
+    ''' Expects a grid bound to a BindingSource. Without a current player row (an empty grid, or
+    ''' the new-entry row) nothing is removed. blnInit stays True during the removal so that
+    ''' handlers checking it ignore any events raised meanwhile.
     ''' </summary>
     Private Sub DelPlayer(ByRef dgv As DataGridView)
         Dim bindSource As BindingSource
 
         blnInit = True
         bindSource = dgv.DataSource
-        bindSource.RemoveAt(dgv.CurrentRow.Index)
+        If dgv.CurrentRow IsNot Nothing AndAlso dgv.CurrentRow.Index < bindSource.Count Then bindSource.RemoveAt(dgv.CurrentRow.Index)
         blnInit = False
     End Sub
 
@@ -101,10 +102,8 @@ Partial Class MainForm
         Lbl_ExcelSheet.Visible = True
         Frame_Excel_Einst_Heim.Visible = True
 
-        ' The guest frame is shown only for more than one team.
-        If LibCvtToInt(Txt_Einst_TeamCount.Text) > 1 Then
-            Frame_Excel_Einst_Gast.Visible = True
-        End If
+        ' The guest frame is shown only for more than one team, and hidden otherwise.
+        Frame_Excel_Einst_Gast.Visible = LibCvtToInt(Txt_Einst_TeamCount.Text) > 1
     End Sub
 
     Private Sub UpdDocFile()

@@ -97,9 +97,9 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub CmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdPrint.Click
-        ' Any failing step is skipped and the next one still runs, so the cursor saved above is
-        ' always restored at the end and a failed print never reaches the user as an error.
-        On Error Resume Next
+        ' A failing step ends the print with a message, and the cursor saved below is restored
+        ' either way.
+        On Error GoTo L0
 
         Dim tmpCursor As Cursor = Cursor.Current
         Cursor.Current = Cursors.WaitCursor
@@ -118,6 +118,9 @@ Partial Friend Class MainForm
         End If
 
         Cursor.Current = tmpCursor
+        Exit Sub
+L0:     Cursor.Current = tmpCursor
+        MessageBox.Show("Fehler beim Drucken: " & Err.Description, "Drucken", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
     Private Sub CmdQuit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdQuit.Click

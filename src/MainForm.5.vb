@@ -120,10 +120,10 @@ Partial Friend Class MainForm
 				.InitialDirectory = udtFI.strDir
 				.FileName = udtFI.strFilename
 				' Steuerdatei anzeigen
-				If .ShowDialog <> Windows.Forms.DialogResult.OK OrElse .FileName.Length = 0 Then Exit Sub
-				' Steuerdatei lesen
-				ReadControlFile(.FileName)
-				mobjAll.CtrlFile = .FileName
+				' Cancelling also resets pwChecked, so the control tab asks for the password again.
+				If .ShowDialog <> Windows.Forms.DialogResult.OK OrElse .FileName.Length = 0 Then pwChecked = False : Exit Sub
+				' Steuerdatei lesen; only a file that was read becomes the current control file
+				If ReadControlFile(.FileName) Then mobjAll.CtrlFile = .FileName
 			End With
 		End Using
 		
@@ -449,7 +449,8 @@ Partial Friend Class MainForm
         ' Errors are skipped, so the wait cursor is always restored at the end.
         On Error Resume Next
 		
-		Dim stsb As ClsStatusblock
+		' A test that fails with an error leaves this block: aborted, with one error.
+		Dim stsb As New ClsStatusblock With {.Rtc = DialogResult.Abort, .ErrCount = 1}
 		Dim savCur As System.Windows.Forms.Cursor
 		
 		savCur = Windows.Forms.Cursor.Current

@@ -79,8 +79,9 @@ L0:   MessageBox.Show("Interner Fehler (Öffnen der Excel-Datei): " & CStr(Err.N
         End If
       Next mobjWorkbook
 
-      'The Workbook could not be found, so we must open it.
-      If mobjWorkbook Is Nothing Then
+      'The Workbook could not be found, so we must open it. After a loop without a match the
+      'variable still holds the last workbook, whose path then differs.
+      If mobjWorkbook Is Nothing OrElse mobjWorkbook.FullName <> strAbsWorkbook Then
         mobjWorkbook = mobjAllWorkbooks.Open(strAbsWorkbook)
       End If
       ' A workbook that is already open is reused, not opened a second time.
@@ -316,8 +317,10 @@ L0:   If blnUserError Then
       mobjTarget = mobjRange.MergeArea
       With mobjTarget.Cells(1, 1)
         blnUserError = True
-        ' The probe really sets the cell to bold, and the format stays after the check.
+        ' The probe sets the cell to bold, then gives it back its own format.
+        Dim blnBold As Boolean = .Font.Bold
         .Font.Bold = True
+        .Font.Bold = blnBold
         blnUserError = False
       End With
       ReleaseComObject(mobjTarget)
@@ -368,7 +371,7 @@ L0:   If blnUserError Then
         Dim lngShapeWidth As Single = .Height + 2 * lngOffsetY
         Dim lngShapeHeight As Single = .Width + 2 * lngOffsetX
 
-        ' The probe draws a real oval on the sheet, and it stays there after the check.
+        ' The probe draws a real oval on the sheet and deletes it again.
         blnUserError = True
         objShapes = mobjActiveSheet.Shapes
         ' AddShape takes Left, Top, Width, Height, so lngShapeHeight goes in as the width and
@@ -377,6 +380,7 @@ L0:   If blnUserError Then
         ' wide and 18 high.
         shpCircle = objShapes.AddShape(Microsoft.Office.Core.MsoAutoShapeType.msoShapeOval, lngShapeX, lngShapeY, lngShapeHeight, lngShapeWidth)
         shpCircle.Fill.Visible = Microsoft.Office.Core.MsoTriState.msoFalse
+        shpCircle.Delete()
         blnUserError = False
       End With
       ReleaseComObject(shpCircle)
@@ -1217,8 +1221,9 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
       intCount = mobjAllSheets.Count
       ' Sheets are numbered from 1 in Excel.
       For i = 1 To intCount
-        mobjActiveSheet = CType(mobjAllSheets(i), Microsoft.Office.Interop.Excel.Worksheet)
-        colNameList.Add(mobjActiveSheet.Name)
+        ' A chart sheet is no worksheet and is left out of the list.
+        mobjActiveSheet = TryCast(mobjAllSheets(i), Microsoft.Office.Interop.Excel.Worksheet)
+        If mobjActiveSheet IsNot Nothing Then colNameList.Add(mobjActiveSheet.Name)
       Next
 
       ' Closing here quits Excel, so a later call starts a new instance.

@@ -141,7 +141,7 @@ Module libPaths
 
     ''' <summary>
     ''' Joins name and type with exactly one dot: ("list","xml"), ("list.","xml") and
-    ''' ("list.",".xml") all give "list.xml". An empty name returns "".
+    ''' ("list.",".xml") all give "list.xml". An empty name returns "", an empty type the name.
     ''' </summary>
     Public Function LibFilename(strFName As String, strFType As String) As String
         Dim strFileName As String
@@ -151,11 +151,11 @@ Module libPaths
         End If
         strFileName = strFName
         If strFileName.EndsWith(".") Then
-            If strFType.Substring(0, 1) = "." Then
+            If strFType.StartsWith(".") Then
                 strFileName = strFileName.Substring(0, strFileName.Length - 1)
             End If
         Else
-            If strFType.Substring(0, 1) <> "." Then
+            If strFType.Length > 0 AndAlso Not strFType.StartsWith(".") Then
                 strFileName = String.Concat(strFileName, ".")
             End If
         End If

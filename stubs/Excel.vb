@@ -277,7 +277,7 @@ Namespace Microsoft.Office.Interop.Excel
         Private ReadOnly mcolShapes As New List(Of Shape)
 
         Public Function AddShape(Type As MsoAutoShapeType, Left As Single, Top As Single, Width As Single, Height As Single) As Shape
-            Dim objShape As New Shape With {.Left = Left, .Top = Top, .Width = Width, .Height = Height}
+            Dim objShape As New Shape With {.Left = Left, .Top = Top, .Width = Width, .Height = Height, .mcolOwner = mcolShapes}
             mcolShapes.Add(objShape)
             Return objShape
         End Function
@@ -293,6 +293,11 @@ Namespace Microsoft.Office.Interop.Excel
         Public Property Width As Single
         Public Property Height As Single
         Public ReadOnly Property Fill As New FillFormat
+        Friend mcolOwner As List(Of Shape)
+
+        Public Sub Delete()
+            mcolOwner.Remove(Me)
+        End Sub
     End Class
 
     Public Class FillFormat

@@ -110,6 +110,26 @@ Public Class ExcelTests
         frm.Hide()
     End Sub
 
+    <Theory>
+    <InlineData(EnMarkCaptain.BOLD, "IsBold")>
+    <InlineData(EnMarkCaptain.CIRCLED, "IsCircled")>
+    Sub CheckBeforeFillMarksOnlyTheCaptain(enMark As EnMarkCaptain, strIsMarked As String)
+        Dim frm = ShowFormWithCells(NewTemplate())
+        frm.Cb_Einst_MarkCaptain.SelectedIndex = enMark
+        EnterTeam(frm, Player("10", "Max", "Muster", True), Player("7", "Kai", "Kapitän", True, blnCaptain:=True))
+        CallPrivate(frm, "UpdateControlData")
+        CallPrivate(frm, "UpdateTeamData", True)
+        Dim objXml As ClsXml = CallPrivate(frm, "mXml")
+        Dim objXls As New ClsExcel
+
+        Assert.Equal(DialogResult.OK, objXls.TestSheet(objXml.Excel, frm).Rtc)
+        Assert.True(objXls.FillSheet(objXml.Excel, CallPrivate(frm, "mXmlHeim"), CallPrivate(frm, "mXmlGast"), frm))
+
+        Assert.Equal({False, True}, {"A10", "A11"}.Select(Function(c) CBool(CallPrivate(objXls, strIsMarked, c))))
+        objXls.CloseWorkbook(False, False, "")
+        frm.Hide()
+    End Sub
+
     <Fact>
     Sub StartersBeyondRowsLeftOutAfterWarning()
         Dim strTemplate As String = NewTemplate()

@@ -80,4 +80,15 @@ Public Class GridTests
         Assert.Equal({"Alpha", "Gamma"}, dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(6).Value)))
         dgv.FindForm().Hide()
     End Sub
+
+    <Fact>
+    Sub DeletePlayerOnEmptyGridRemovesNothingAndEndsInit()
+        Dim frm = ShowMainForm()
+
+        frm.CmdDelPlayerHeim.PerformClick()
+
+        Assert.Equal(0, CType(frm.DataGridView_Heim.DataSource, BindingSource).Count)
+        Assert.False(CallPrivate(frm, "blnInit"))
+        frm.Hide()
+    End Sub
 End Class

@@ -49,6 +49,27 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Sub ExcelFormImportedWhileTemplateStillOpen()
+        Dim strTemplate As String = ExcelTests.NewTemplate()
+        Dim frm = ExcelTests.ShowFormWithCells(strTemplate)
+        Dim strFile As String = Path.Combine(Path.GetDirectoryName(strTemplate), "Spiel.xlsx")
+        Using wb As New XLWorkbook(strTemplate)
+            wb.Worksheet("Spielbericht").Cell("B2").Value = "FC Import"
+            wb.SaveAs(strFile)
+        End Using
+        ' A check that ended with an error leaves the template open in the shared Excel.
+        CallPrivate(frm, "UpdateControlData")
+        Dim objCheck As New ClsExcel
+        objCheck.TestSheet(CType(CallPrivate(frm, "mXml"), ClsXml).Excel, frm)
+
+        CallPrivate(frm, "ImportTeamData", strFile)
+
+        Assert.Equal("FC Import", frm.Txt_Heim_Verein.Text)
+        objCheck.CloseWorkbook(False, False, "")
+        frm.Hide()
+    End Sub
+
+    <Fact>
     Sub WordFormImportedIntoGuestTab()
         Dim strDir As String = NewTemplateFolder()
         Dim strTemplate As String = Path.Combine(strDir, "Vorlage.docx")

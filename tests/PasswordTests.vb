@@ -43,6 +43,18 @@ Public Class PasswordTests
     End Sub
 
     <Fact>
+    Sub CancelledControlFileLoadKeepsSettingsTabGuarded()
+        Dim frm = ShowMainForm()
+
+        ' Datei > Steuerdatei laden asks for the password; its file dialog is then cancelled.
+        AnswerModals(Sub() CallPrivate(frm, "MenLoad_Control_Click", frm, EventArgs.Empty), DialogResult.OK, Sub(f) EnterPassword(f, "0000"))
+        AnswerModals(Sub() frm.SSTab.SelectedIndex = 0, DialogResult.OK, Sub(f) CType(f, FrmPwInput).cmdCancel.PerformClick())
+
+        Assert.Equal(1, frm.SSTab.SelectedIndex)
+        frm.Hide()
+    End Sub
+
+    <Fact>
     Sub PasswordChangesOnlyWithOldOneAndConfirmationAndIsKeptInIni()
         Dim frm = ShowMainForm()
         Dim objAll As ClsAll = CallPrivate(frm, "mobjAll")

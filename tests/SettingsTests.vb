@@ -44,4 +44,16 @@ Public Class SettingsTests
         Assert.Same(frm.SSTab_Gast, frm.SSTab.TabPages(2))
         frm.Hide()
     End Sub
+
+    <Fact>
+    Sub NameWithoutExtensionSwitchedToWordAsksForDocument()
+        Dim frm = ShowMainForm()
+        frm.Txt_Einst_Filename.Text = "liste"
+        Dim strTitle As String = ""
+
+        AnswerModals(Sub() frm.Cb_Einst_Filetype.SelectedIndex = 1, DialogResult.OK, Sub(f) strTitle = f.Text)
+
+        Assert.Equal("Word-Datei öffnen", strTitle)
+        frm.Hide()
+    End Sub
 End Class
