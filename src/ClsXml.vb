@@ -166,9 +166,9 @@ Friend Class ClsXml
                 ' Only the exact texts DOC and DOCX select the document source (1). Any other
                 ' text, including an empty one, selects the spreadsheet source (0).
                 If strType = "DOC" Or strType = "DOCX" Then
-                    mlngFiletype = 1
+                    mlngFiletype = EnFileType.C_CB_IDX_WORD
                 Else
-                    mlngFiletype = 0
+                    mlngFiletype = EnFileType.C_CB_IDX_EXCEL
                 End If
                 strDivision = "DATEI"
                 mstrFilename = XMLgetString(xmlNode, strDivision)
@@ -206,12 +206,12 @@ Friend Class ClsXml
                 strDivision = "TYP"
                 Dim strType As String = XMLgetString(xmlElem, strDivision)
                 If strType = "DOC" Or strType = "DOCX" Then
-                    mlngFiletype = 1
+                    mlngFiletype = EnFileType.C_CB_IDX_WORD
                     ' A document source has no sheet, so the sheet name is cleared instead of
                     ' keeping an earlier one.
                     mstrExcelSheet = ""
                 Else
-                    mlngFiletype = 0
+                    mlngFiletype = EnFileType.C_CB_IDX_EXCEL
                     strDivision = "TABELLE"
                     mstrExcelSheet = XMLgetString(xmlElem, strDivision)
                 End If
@@ -253,7 +253,7 @@ Friend Class ClsXml
         ' If ALLGEMEIN is missing, the file type left by the constructor or an earlier read
         ' decides which section reader runs. Only the chosen object is read; the other one keeps
         ' its data.
-        If mlngFiletype = 0 Then
+        If mlngFiletype = EnFileType.C_CB_IDX_EXCEL Then
             If Not mXmlExcel.ReadFile(nCtrlFileVersion, xmlElement) Then Return False
         Else
             If Not mXmlWord.ReadFile(nCtrlFileVersion, xmlElement) Then Return False
@@ -285,14 +285,14 @@ Friend Class ClsXml
         xmlNode = xmlDoc.CreateElement("VERSION")
         ' Files are always written as version 2, so a version-1 file that is read and saved again
         ' is converted to the attribute layout below.
-        xmlText = xmlDoc.CreateTextNode(2.ToString(Globalization.CultureInfo.CurrentCulture))
+        xmlText = xmlDoc.CreateTextNode(C_XMLSTR_CTRL_VERSION_ID.ToString(Globalization.CultureInfo.CurrentCulture))
         xmlNode.AppendChild(xmlText)
         xmlDoc.DocumentElement.AppendChild(xmlNode)
 
         xmlNode = xmlDoc.CreateElement("ALLGEMEIN")
 
         xmlElement = xmlDoc.CreateElement("DATEI")
-        If mlngFiletype = 1 Then
+        If mlngFiletype = EnFileType.C_CB_IDX_WORD Then
             ' The type is always written as DOCX or XLSX. The reader treats every type other than
             ' DOC or DOCX as a spreadsheet, so a .doc source still reads back as a document.
             xmlElement.SetAttribute("TYP", "DOCX")
@@ -301,7 +301,7 @@ Friend Class ClsXml
         End If
         xmlElement.SetAttribute("NAME", mstrFilename)
         ' TABELLE is written only for a spreadsheet source.
-        If mlngFiletype = 0 Then
+        If mlngFiletype = EnFileType.C_CB_IDX_EXCEL Then
             xmlElement.SetAttribute("TABELLE", mstrExcelSheet)
         End If
         xmlNode.AppendChild(xmlElement)
@@ -327,7 +327,7 @@ Friend Class ClsXml
 
         ' The chosen object appends its own sections after ALLGEMEIN; the other object's data is
         ' not saved.
-        If mlngFiletype = 0 Then
+        If mlngFiletype = EnFileType.C_CB_IDX_EXCEL Then
             mXmlExcel.WriteFile(xmlDoc)
         Else
             mXmlWord.WriteFile(xmlDoc)
@@ -466,7 +466,7 @@ Friend Class ClsXml
     Public Sub New()
         ' New settings describe one team of 11 players and 5 substitutes from a spreadsheet.
         ' Category and cutoff stay Nothing until ReadFile or UpdateAllgemein sets them.
-        mlngFiletype = 0
+        mlngFiletype = EnFileType.C_CB_IDX_EXCEL
 
         mstrFilename = ""
         mstrExcelSheet = ""

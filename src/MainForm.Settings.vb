@@ -102,7 +102,7 @@ Partial Friend Class MainForm
 		' Öffnen der Steuerdatei
 		
 		' check password
-		If SSTab.SelectedIndex <> 0 Then
+		If SSTab.SelectedIndex <> EnSSTAB.C_TAB_CONTROL Then
 			' Outside the control tab the password is checked here. pwChecked then stops the
 			' switch to tab 0 below from asking again.
 			CheckPassword()
@@ -129,7 +129,7 @@ Partial Friend Class MainForm
 		
 		' This raises SSTab.Selecting. pwChecked is still True at this point and is reset only
 		' afterwards.
-		SSTab.SelectedIndex = 0
+		SSTab.SelectedIndex = EnSSTAB.C_TAB_CONTROL
 		pwChecked = False
 	End Sub
 	
@@ -171,9 +171,9 @@ Partial Friend Class MainForm
 		
 		' Tab 1 is the home team and tab 2 the guest team. On the control tab nothing is saved,
 		' though UpdateTeamData has already run.
-		If SSTab.SelectedIndex = 1 Then
+		If SSTab.SelectedIndex = EnSSTAB.C_TAB_HOME Then
 			SaveAs(mXmlHeim, strFileTeamH)
-		ElseIf SSTab.SelectedIndex = 2 Then 
+		ElseIf SSTab.SelectedIndex = EnSSTAB.C_TAB_GUEST Then 
 			SaveAs(mXmlGast, strFileTeamG)
 		End If
 	End Sub
@@ -182,7 +182,7 @@ Partial Friend Class MainForm
 	Public Sub MenSaveAs_Control_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenSaveAs_Control.Click
 		
 		' check password
-		If SSTab.SelectedIndex <> 0 Then
+		If SSTab.SelectedIndex <> EnSSTAB.C_TAB_CONTROL Then
 			CheckPassword()
 			If FrmPwInput.PwOkay = False Then Exit Sub
 		End If
@@ -286,7 +286,7 @@ Partial Friend Class MainForm
 		
 		' Index 0 is the control tab. Entering it asks for the password unless blnInit or
 		' pwChecked is set.
-		If SSTab.SelectedIndex = 0 Then
+		If SSTab.SelectedIndex = EnSSTAB.C_TAB_CONTROL Then
 			
 			' CONTROL ===============================================
 			If blnInit = False And pwChecked = False Then
@@ -333,7 +333,7 @@ Partial Friend Class MainForm
 
             ' Coming from the control tab, its fields are written back before the team tabs are
             ' used.
-            If (SSTabPrevIndex = 0) Then
+            If (SSTabPrevIndex = EnSSTAB.C_TAB_CONTROL) Then
                 UpdateControlData()
             End If
 
@@ -350,12 +350,12 @@ Partial Friend Class MainForm
 		
 		' Checkboxen umgehend reagieren lassen (CellValueChanged wird dann im selben Augenblick aufgerufen)
 		With dgv
-			' Commit checkbox edits in columns 1, 2, 4 and 5 at once, so CellValueChanged runs on
+			' Commit checkbox edits in the four check box columns at once, so CellValueChanged runs on
 			' the click itself rather than only when the cell is left.
-			If .IsCurrentCellDirty AndAlso (.CurrentCell.ColumnIndex = 1 _
-			Or .CurrentCell.ColumnIndex = 2 _
-			Or .CurrentCell.ColumnIndex = 4 _
-			Or .CurrentCell.ColumnIndex = 5) Then
+			If .IsCurrentCellDirty AndAlso (.CurrentCell.ColumnIndex = C_COL_IS_PLAYER _
+			Or .CurrentCell.ColumnIndex = C_COL_IS_SUBSTITUDE _
+			Or .CurrentCell.ColumnIndex = C_COL_IS_CAPTAIN _
+			Or .CurrentCell.ColumnIndex = C_COL_IS_KEEPER) Then
 				.CommitEdit(DataGridViewDataErrorContexts.Commit)
 			End If
 		End With
@@ -370,53 +370,52 @@ Partial Friend Class MainForm
             ' skipped.
             If .CurrentCell Is Nothing Then Exit Sub
 
-            If e.ColumnIndex = 1 Then ' Caption "Spieler"
-                ' Column 1 is Spieler, 2 Reserve, 4 Torwart and 5 Captain. A row can't be both
-                ' Spieler and Reserve.
-                If CType(.Rows(e.RowIndex).Cells(e.ColumnIndex), DataGridViewCheckBoxCell).Value Then
-                    .Rows(e.RowIndex).Cells(2).Value = False
+            If e.ColumnIndex = C_COL_IS_PLAYER Then ' Caption "Spieler"
+                ' A row can't be both Spieler and Reserve.
+                If .Rows(e.RowIndex).Cells(e.ColumnIndex).Value Then
+                    .Rows(e.RowIndex).Cells(C_COL_IS_SUBSTITUDE).Value = False
                     ' Wenn "Spieler" angeklickt wird, muss innerhalb des DGV "Reserve" == false werden
-                    ' und eventuelle "Captains"-Kennzeichen unter den Spielern gelöscht werden
-                    If .Rows(e.RowIndex).Cells(5).Value Then
+                    ' und ein anderer "Torwart" unter den Spielern wird Reservespieler
+                    If .Rows(e.RowIndex).Cells(C_COL_IS_KEEPER).Value Then
                         Dim i As Integer
                         For i = 0 To .RowCount - 1
                             If i <> e.RowIndex Then
-                                If CBool(.Rows(i).Cells(5).Value) And CBool(.Rows(i).Cells(1).Value) Then
-                                    .Rows(i).Cells(1).Value = False
-                                    .Rows(i).Cells(2).Value = True
+                                If CBool(.Rows(i).Cells(C_COL_IS_KEEPER).Value) And CBool(.Rows(i).Cells(C_COL_IS_PLAYER).Value) Then
+                                    .Rows(i).Cells(C_COL_IS_PLAYER).Value = False
+                                    .Rows(i).Cells(C_COL_IS_SUBSTITUDE).Value = True
                                 End If
                             End If
                         Next i
                     End If
                 End If
-            ElseIf e.ColumnIndex = 2 Then ' Caption "Reserve"
-                If CType(.Rows(e.RowIndex).Cells(e.ColumnIndex), DataGridViewCheckBoxCell).Value Then
+            ElseIf e.ColumnIndex = C_COL_IS_SUBSTITUDE Then ' Caption "Reserve"
+                If .Rows(e.RowIndex).Cells(e.ColumnIndex).Value Then
                     ' Wenn "Reserve" angeklickt wird, muss innerhalb des DGV "Spieler" == false werden
-                    .Rows(e.RowIndex).Cells(1).Value = False
+                    .Rows(e.RowIndex).Cells(C_COL_IS_PLAYER).Value = False
                 End If
-            ElseIf e.ColumnIndex = 4 Then ' Caption "Torwart"
-                ' Only one goalkeeper per grid: checking one row clears column 4 in all other
+            ElseIf e.ColumnIndex = C_COL_IS_CAPTAIN Then ' Caption "Captain"
+                ' Only one captain per grid: checking one row clears the captain in all other
                 ' rows.
-                If CType(.Rows(e.RowIndex).Cells(e.ColumnIndex), DataGridViewCheckBoxCell).Value Then
-                    ' Alle anderen Zeilen auf "Torwart" = false stellen
+                If .Rows(e.RowIndex).Cells(e.ColumnIndex).Value Then
+                    ' Alle anderen Zeilen auf "Captain" = false stellen
                     Dim i As Integer
                     For i = 0 To .RowCount - 1
                         If i <> e.RowIndex Then
-                            .Rows(i).Cells(4).Value = False
+                            .Rows(i).Cells(C_COL_IS_CAPTAIN).Value = False
                         End If
                     Next
                 End If
-            ElseIf e.ColumnIndex = 5 Then ' Caption "Captain"
+            ElseIf e.ColumnIndex = C_COL_IS_KEEPER Then ' Caption "Torwart"
                 With .Rows(e.RowIndex)
-                    ' Wenn "Captain" angeklickt wird, muss "Spieler" = true werden
-                    ' und eventuelle anderen "Captains"-Kennzeichen unter den Spielern gelöscht werden
-                    If CBool(CType(.Cells(e.ColumnIndex), DataGridViewCheckBoxCell).Value) And CBool(.Cells(1).Value) Then
+                    ' Wenn "Torwart" bei einem Spieler angeklickt wird, wird ein anderer "Torwart"
+                    ' unter den Spielern Reservespieler
+                    If CBool(.Cells(e.ColumnIndex).Value) And CBool(.Cells(C_COL_IS_PLAYER).Value) Then
                         Dim i As Integer
                         For i = 0 To .DataGridView.RowCount - 1
                             If i <> e.RowIndex Then
-                                If CBool(.DataGridView.Rows(i).Cells(5).Value) And CBool(.DataGridView.Rows(i).Cells(1).Value) Then
-                                    .DataGridView.Rows(i).Cells(1).Value = False
-                                    .DataGridView.Rows(i).Cells(2).Value = True
+                                If CBool(.DataGridView.Rows(i).Cells(C_COL_IS_KEEPER).Value) And CBool(.DataGridView.Rows(i).Cells(C_COL_IS_PLAYER).Value) Then
+                                    .DataGridView.Rows(i).Cells(C_COL_IS_PLAYER).Value = False
+                                    .DataGridView.Rows(i).Cells(C_COL_IS_SUBSTITUDE).Value = True
                                 End If
                             End If
                         Next i

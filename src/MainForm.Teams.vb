@@ -73,7 +73,7 @@ Partial Friend Class MainForm
         Dim strFilter As String = mXml.Altersprüfung
 
         ' Datenübernahme erfolgt nur, wenn explizit (updateAll=True) oder "Teams" gefordert
-        If (SSTab.SelectedIndex = 1) OrElse (updAll) Then
+        If (SSTab.SelectedIndex = EnSSTAB.C_TAB_HOME) OrElse (updAll) Then
             ' Index 1 is the home (or single) team tab.
             Call mXmlHeim.UpdateData(
                 Txt_Heim_Verein, Txt_Heim_Vereinsnummer, Txt_Heim_Kategorie, Txt_Heim_Betreuer_Vorname, Txt_Heim_Betreuer_Nachname,
@@ -86,7 +86,7 @@ Partial Friend Class MainForm
         If LibCvtToInt(Txt_Einst_TeamCount.Text) = 1 Then Exit Sub
 
         ' die zweite Mannschaft nur, wenn selektiert oder explizit per updateAll = True
-        If (SSTab.SelectedIndex = 2) OrElse (updAll) Then
+        If (SSTab.SelectedIndex = EnSSTAB.C_TAB_GUEST) OrElse (updAll) Then
             Call mXmlGast.UpdateData(
                 Txt_Gast_Verein, Txt_Gast_Vereinsnummer, Txt_Gast_Kategorie, Txt_Gast_Betreuer_Vorname, Txt_Gast_Betreuer_Nachname,
                 Txt_Gast_Betreuer_Strasse, Txt_Gast_Betreuer_PLZ, Txt_Gast_Betreuer_Ort, Txt_Gast_Trainer_Vorname,
@@ -111,7 +111,7 @@ Partial Friend Class MainForm
 
         ' Index 0 is "Excel-Datei" and index 1 is "Word-Datei", in the order the items are added
         ' in MainForm_Load.
-        If (Cb_Einst_Filetype.SelectedIndex = 0) Then
+        If (Cb_Einst_Filetype.SelectedIndex = EnFileType.C_CB_IDX_EXCEL) Then
             Call PrintWithExcel()
         Else
             Call PrintWithWord()
@@ -203,7 +203,7 @@ L0:     Cursor.Current = tmpCursor
         ' disabled.
         If mobjAll.CtrlFile.Length = 0 Then
             Txt_Einst_TeamCount.Text = "1"
-            SSTab.SelectedIndex = 1
+            SSTab.SelectedIndex = EnSSTAB.C_TAB_HOME
             MenLoad.Enabled = True
             MenSaveAs.Enabled = True
             MenLoad_Control.Enabled = False
@@ -212,7 +212,7 @@ L0:     Cursor.Current = tmpCursor
             CmdPrint.Enabled = False
             Call UpdateGUI()
         ElseIf ReadControlFile(LibAbsPath(mobjAll.CtrlFile)) And mobjAll.CtrlFile.Length > 0 Then
-            SSTab.SelectedIndex = 1
+            SSTab.SelectedIndex = EnSSTAB.C_TAB_HOME
             MenLoad.Enabled = True
             MenSaveAs.Enabled = True
             MenLoad_Control.Enabled = False
@@ -228,7 +228,7 @@ L0:     Cursor.Current = tmpCursor
         Else
             ' A control file is named but could not be read. The settings tab stays open, and only
             ' the control-file menus are enabled.
-            SSTab.SelectedIndex = 0
+            SSTab.SelectedIndex = EnSSTAB.C_TAB_CONTROL
             MenLoad.Enabled = False
             MenSaveAs.Enabled = False
             MenLoad_Control.Enabled = True
@@ -339,9 +339,9 @@ L0:     Cursor.Current = tmpCursor
 
         ' On success, strFileTeamH or strFileTeamG holds the file just chosen and becomes the
         ' default for the next load.
-        If SSTab.SelectedIndex = 1 Then
+        If SSTab.SelectedIndex = EnSSTAB.C_TAB_HOME Then
             If MayOverwrite() AndAlso LoadTeam(mXmlHeim, strFileTeamH) Then ShowTeam()
-        ElseIf SSTab.SelectedIndex = 2 Then
+        ElseIf SSTab.SelectedIndex = EnSSTAB.C_TAB_GUEST Then
             If MayOverwrite() AndAlso LoadTeam(mXmlGast, strFileTeamG) Then ShowTeam()
         End If
         blnInit = False
@@ -353,7 +353,7 @@ L0:     Cursor.Current = tmpCursor
     Private Function MayOverwrite() As Boolean
         Dim strMsg As String
 
-        If SSTab.SelectedIndex = 1 Then
+        If SSTab.SelectedIndex = EnSSTAB.C_TAB_HOME Then
             If DgvIsEmpty(DataGridView_Heim) Then Return True
             ' More than two tabs means both teams are shown, so the message names the home
             ' team explicitly.
@@ -383,7 +383,7 @@ L0:     Cursor.Current = tmpCursor
     ''' Shows the team of the selected tab (1 home or the only team, 2 guest) in its controls.
     ''' </summary>
     Private Sub ShowTeam()
-        If SSTab.SelectedIndex = 1 Then
+        If SSTab.SelectedIndex = EnSSTAB.C_TAB_HOME Then
             ' Kopfdaten aus mXmlmXmlHeim(MannschaftHeim)-Objekt übertragen
             With mXmlHeim
                 .LoadVerein(Txt_Heim_Verein, Txt_Heim_Vereinsnummer, Txt_Heim_Kategorie)
@@ -403,7 +403,7 @@ L0:     Cursor.Current = tmpCursor
     End Sub
 
     Private Sub MenImportTeamData_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenImportTeamData.Click
-        If (SSTab.SelectedIndex <> 1 AndAlso SSTab.SelectedIndex <> 2) OrElse Not MayOverwrite() Then Exit Sub
+        If (SSTab.SelectedIndex <> EnSSTAB.C_TAB_HOME AndAlso SSTab.SelectedIndex <> EnSSTAB.C_TAB_GUEST) OrElse Not MayOverwrite() Then Exit Sub
 
         Using dlgOpenFile As New OpenFileDialog
             With dlgOpenFile
@@ -423,7 +423,7 @@ L0:     Cursor.Current = tmpCursor
     ''' Reads the team of the selected tab back from a filled form and, on success, shows it.
     ''' </summary>
     Private Sub ImportTeamData(ByVal strFile As String)
-        Dim blnHeim As Boolean = (SSTab.SelectedIndex = 1)
+        Dim blnHeim As Boolean = (SSTab.SelectedIndex = EnSSTAB.C_TAB_HOME)
         Dim objTeam As ClsXmlMannschaft = If(blnHeim, mXmlHeim, mXmlGast)
         Dim blnOk As Boolean
 
@@ -465,23 +465,23 @@ L0:     Cursor.Current = tmpCursor
 
         If tmpCount = 1 Then
             Frame_Excel_Einst_Gast.Visible = False
-            SSTab.TabPages(1).Text = "Mannschaft"
+            SSTab.TabPages(EnSSTAB.C_TAB_HOME).Text = "Mannschaft"
 
             If (SSTab.TabPages.Count = 3) Then
                 ' The removed guest page is kept in tabPageG so that it can be added back later.
                 ' Adding it appends it at index 2, which MenLoad_Click and UpdateTeamData treat as
                 ' the guest tab.
-                tabPageG = SSTab.TabPages(2)
-                SSTab.TabPages.Remove(SSTab.TabPages(2))
+                tabPageG = SSTab.TabPages(EnSSTAB.C_TAB_GUEST)
+                SSTab.TabPages.Remove(SSTab.TabPages(EnSSTAB.C_TAB_GUEST))
             End If
         Else
-            If Cb_Einst_Filetype.SelectedIndex = 0 Then
+            If Cb_Einst_Filetype.SelectedIndex = EnFileType.C_CB_IDX_EXCEL Then
                 ' In Excel mode the guest frame is shown, as the home frame is, when the template
                 ' exists. In Word mode it is left unchanged.
                 Frame_Excel_Einst_Gast.Visible = TemplateExists()
             End If
 
-            SSTab.TabPages(1).Text = "Heim"
+            SSTab.TabPages(EnSSTAB.C_TAB_HOME).Text = "Heim"
 
             If (SSTab.TabPages.Count = 2) Then
                 SSTab.TabPages.Add(tabPageG)

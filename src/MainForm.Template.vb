@@ -21,7 +21,7 @@ Partial Class MainForm
 		If Not blnInit Then
             fix = LibSplitFilename_3(Txt_Einst_Filename.Text.Trim())
 			' Index 0 means Excel; any other index means Word.
-			If Cb_Einst_Filetype.SelectedIndex = 0 Then
+			If Cb_Einst_Filetype.SelectedIndex = EnFileType.C_CB_IDX_EXCEL Then
                 ' The extension is swapped only if it belongs to the other file type. For example,
                 ' "liste.docx" becomes "liste.xlsx", and ".dotx" also matches ".do". Unrelated
                 ' extensions are kept.
@@ -127,7 +127,7 @@ Partial Class MainForm
             Txt_Einst_AnzSpieler.Enabled = True
             Txt_Einst_AnzReserve.Enabled = True
 
-            If Cb_Einst_Filetype.SelectedIndex = 0 Then
+            If Cb_Einst_Filetype.SelectedIndex = EnFileType.C_CB_IDX_EXCEL Then
                 UpdExcelFile(strDefSheet)
             Else
                 UpdDocFile()
@@ -225,7 +225,7 @@ Partial Class MainForm
     Private Sub FindFile()
         ' This uses the same index rule as the file-type handler: 0 selects Excel, anything else
         ' selects Word.
-        If Cb_Einst_Filetype.SelectedIndex = 0 Then FindExcelTemplate() Else FindDocTemplate()
+        If Cb_Einst_Filetype.SelectedIndex = EnFileType.C_CB_IDX_EXCEL Then FindExcelTemplate() Else FindDocTemplate()
     End Sub
 
     Private Sub CmdFindFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdFindFile.Click

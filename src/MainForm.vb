@@ -71,7 +71,7 @@ Partial Friend Class MainForm
     Private Const C_COL_IS_PLAYER As Short = 1
     Private Const C_COL_IS_SUBSTITUDE As Short = 2
     Private Const C_COL_IS_CAPTAIN As Short = 4
-    Private Const C_COL_IS_KEAPER As Short = 5
+    Private Const C_COL_IS_KEEPER As Short = 5
 #End Region ' member constants
 
 #Region "Member Variables"
