@@ -139,9 +139,7 @@ L0:
     End Function
 
     Private Function GetDateValue(ByRef strBmName As String) As Date
-        Dim strStr = GetStringValue(strBmName)
-
-        Return LibCvtToDate(strStr)
+        Return LibCvtToDate(GetStringValue(strBmName))
     End Function
 
     Private Function TestVerein(ByRef verein As ClsXmlUseVerein, ByRef strPrefix As String, ByRef strTitle As String) As ClsStatusblock

@@ -56,7 +56,7 @@ Friend Class ClsXmlMannschaft
 
     Public ReadOnly Property PlayerCount() As Integer
         Get
-            Return CInt(mobjSpielerliste.PlayerCount)
+            Return mobjSpielerliste.PlayerCount
         End Get
     End Property 'PlayerCount() As Integer
 
@@ -220,9 +220,9 @@ Friend Class ClsXmlMannschaft
             Else
                 mobjVerein = New ClsXmlVerein()
                 With mobjVerein
-                    .Name = CType(libXML.XMLgetString(objVereinNode, "NAME"), String)
-                    .Nummer = CType(libXML.XMLgetString(objVereinNode, "NUMMER"), String)
-                    .Kategorie = CType(libXML.XMLgetString(objVereinNode, "KATEGORIE"), String)
+                    .Name = libXML.XMLgetString(objVereinNode, "NAME")
+                    .Nummer = libXML.XMLgetString(objVereinNode, "NUMMER")
+                    .Kategorie = libXML.XMLgetString(objVereinNode, "KATEGORIE")
                 End With
             End If
 
@@ -232,10 +232,10 @@ Friend Class ClsXmlMannschaft
             Else
                 mobjTrainer = New ClsXmlPerson()
                 With mobjTrainer
-                    .SplittedName(CType(libXML.XMLgetString(objTrainerNode, "NAME"), String), libDefinition.EnFormatName.C_CB_IDX_NAME_FIRST_SUR)
-                    .Strasse = CType(libXML.XMLgetString(objTrainerNode, "STRASSE"), String)
-                    .PLZ = CType(libXML.XMLgetString(objTrainerNode, "PLZ"), String)
-                    .Wohnort = CType(libXML.XMLgetString(objTrainerNode, "WOHNORT"), String)
+                    .SplittedName(libXML.XMLgetString(objTrainerNode, "NAME"), libDefinition.EnFormatName.C_CB_IDX_NAME_FIRST_SUR)
+                    .Strasse = libXML.XMLgetString(objTrainerNode, "STRASSE")
+                    .PLZ = libXML.XMLgetString(objTrainerNode, "PLZ")
+                    .Wohnort = libXML.XMLgetString(objTrainerNode, "WOHNORT")
                 End With
             End If
 
@@ -245,10 +245,10 @@ Friend Class ClsXmlMannschaft
             Else
                 mobjBetreuer = New ClsXmlPerson()
                 With mobjBetreuer
-                    .SplittedName(CType(libXML.XMLgetString(objBetreuerNode, "NAME"), String), libDefinition.EnFormatName.C_CB_IDX_NAME_FIRST_SUR)
-                    .Strasse = CType(libXML.XMLgetString(objBetreuerNode, "STRASSE"), String)
-                    .PLZ = CType(libXML.XMLgetString(objBetreuerNode, "PLZ"), String)
-                    .Wohnort = CType(libXML.XMLgetString(objBetreuerNode, "WOHNORT"), String)
+                    .SplittedName(libXML.XMLgetString(objBetreuerNode, "NAME"), libDefinition.EnFormatName.C_CB_IDX_NAME_FIRST_SUR)
+                    .Strasse = libXML.XMLgetString(objBetreuerNode, "STRASSE")
+                    .PLZ = libXML.XMLgetString(objBetreuerNode, "PLZ")
+                    .Wohnort = libXML.XMLgetString(objBetreuerNode, "WOHNORT")
                 End With
             End If
 
@@ -408,7 +408,7 @@ Friend Class ClsXmlMannschaft
         objVersionNode = objXMLDoc.CreateElement("VERSION")
         ' Must equal the version ReadFile treats as the current format. Otherwise files written
         ' here would go through the NAME-based branch or be refused.
-        objVersionTextNode = objXMLDoc.CreateTextNode("2.0".ToString(Globalization.CultureInfo.CurrentCulture))
+        objVersionTextNode = objXMLDoc.CreateTextNode("2.0")
         objVersionNode.AppendChild(objVersionTextNode)
         objRootNode.AppendChild(objVersionNode)
 

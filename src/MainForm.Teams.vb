@@ -70,8 +70,6 @@ Partial Friend Class MainForm
     ' *****************************************************************************************
     Private Sub UpdateTeamData(ByVal updAll As Boolean)
 
-        Dim strFilter As String = mXml.Altersprüfung
-
         ' Datenübernahme erfolgt nur, wenn explizit (updateAll=True) oder "Teams" gefordert
         If (SSTab.SelectedIndex = EnSSTAB.C_TAB_HOME) OrElse (updAll) Then
             ' Index 1 is the home (or single) team tab.

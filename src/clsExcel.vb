@@ -944,7 +944,6 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
         .IsCaptain = False
         .IsKeeper = False
         .UnMaskedTricotnr(GetStringValue(coordSpieler.TricotNr))
-        blnTemp = False
         ' Captain detection does not depend on markCaptain. A circle around the number, a bold
         ' name or an underlined name each sets IsCaptain, checked in that order, and the first hit
         ' skips the rest.
@@ -1117,7 +1116,7 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
         If Not FillPerson(CType(mForm.Cb_Einst_Spielernamen.SelectedIndex, EnFormatName), .CoordTrainer, objTeam.Trainer) Then Return False
         If Not ClearPerson(.CoordBetreuer) Then Return False
         If Not FillPerson(CType(mForm.Cb_Einst_Spielernamen.SelectedIndex, EnFormatName), .CoordBetreuer, objTeam.Betreuer) Then Return False
-        intZeilen = LibCvtToInt(CType(mForm.Txt_Einst_AnzSpieler, TextBox).Text)
+        intZeilen = LibCvtToInt(mForm.Txt_Einst_AnzSpieler.Text)
         For i = 1 To intZeilen
           If Not ClearSpieler(ClsXmlCoordMannschaft.PlayerCoords(.CoordSpieler1, i - 1)) Then Return False
         Next
@@ -1130,7 +1129,7 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
           If objSpieler IsNot Nothing AndAlso objSpieler.IsStartPlayer Then colSpieler.Add(objSpieler)
         Next
 
-        intZeilen = LibCvtToInt(CType(mForm.Txt_Einst_AnzSpieler, TextBox).Text)
+        intZeilen = LibCvtToInt(mForm.Txt_Einst_AnzSpieler.Text)
         If colSpieler.PlayerCount > intZeilen Then
           ' Es ist nicht die Aufgabe der Export-Klasse zu entscheiden, ob der Benutzer zu viele Spieler gewählt hat
           MessageBox.Show("Es können maximal " & CStr(intZeilen) & " Spieler gemeldet werden.", objTeam.Verein.Name)
@@ -1156,7 +1155,7 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
           End If
         Next
 
-        intZeilen = LibCvtToInt(CType(mForm.Txt_Einst_AnzReserve, TextBox).Text)
+        intZeilen = LibCvtToInt(mForm.Txt_Einst_AnzReserve.Text)
         For i = 1 To intZeilen
           If Not ClearSpieler(ClsXmlCoordMannschaft.PlayerCoords(.CoordReserve1, i - 1)) Then Return False
         Next
@@ -1170,7 +1169,7 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
           If objSpieler IsNot Nothing AndAlso objSpieler.IsSubstitude Then colSpieler.Add(objSpieler)
         Next
 
-        intZeilen = LibCvtToInt(CType(mForm.Txt_Einst_AnzReserve, TextBox).Text)
+        intZeilen = LibCvtToInt(mForm.Txt_Einst_AnzReserve.Text)
         If colSpieler.PlayerCount > intZeilen Then
           ' Es ist nicht die Aufgabe der Export-Klasse zu entscheiden, ob der Benutzer zu viele Spieler gewählt hat
           If intZeilen = 0 Then
@@ -1297,7 +1296,7 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
       ' The import replaces the player list and does not add to it.
       dataTeam.PlayerList.Clear()
       Dim intRecId As Integer = 0
-      Dim intSpielerzeilen As Integer = LibCvtToInt(CType(mForm.Txt_Einst_AnzSpieler, TextBox).Text)
+      Dim intSpielerzeilen As Integer = LibCvtToInt(mForm.Txt_Einst_AnzSpieler.Text)
       For i As Integer = 1 To intSpielerzeilen
         Dim xmlCoordSpieler As ClsXmlCoordSpieler = ClsXmlCoordMannschaft.PlayerCoords(coordTeam.CoordSpieler1, i - 1)
         Dim xmlSpieler As ClsXmlSpieler = ImportSpieler(CType(mForm.Cb_Einst_Spielernamen.SelectedIndex, EnFormatName),
@@ -1315,7 +1314,7 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
         End If
       Next i
 
-      intSpielerzeilen = LibCvtToInt(CType(mForm.Txt_Einst_AnzReserve, TextBox).Text)
+      intSpielerzeilen = LibCvtToInt(mForm.Txt_Einst_AnzReserve.Text)
       For i As Integer = 1 To intSpielerzeilen
         Dim xmlCoordSpieler As ClsXmlCoordSpieler = ClsXmlCoordMannschaft.PlayerCoords(coordTeam.CoordReserve1, i - 1)
         Dim xmlSpieler As ClsXmlSpieler = ImportSpieler(CType(mForm.Cb_Einst_Spielernamen.SelectedIndex, EnFormatName),

@@ -43,8 +43,7 @@ Module libPaths
     Public Function LibGetDocPath() As String
         Dim strRootDir As String = My.Application.Info.DirectoryPath
         ' The docs folder is a sibling of the program folder: "C:\App\bin" gives "C:\App\docs".
-        Dim docDir = Path.Combine(LibRootDirName(strRootDir), "docs")
-        Return docDir
+        Return Path.Combine(LibRootDirName(strRootDir), "docs")
     End Function
 
     Public Function LibGetDefaultDataPath() As String
@@ -100,10 +99,7 @@ Module libPaths
         Return LibAbsPath(Path.Combine(sFileInfo.strDir, LibFilename(sFileInfo.strFName, sFileInfo.strFType)))
     End Function
     Public Function LibOutputFilename(strVerein As String, strExt As String) As String
-        Dim strFilename = Path.Combine(strVerein, strExt)
-        strFilename = LibFilename(strVerein, strExt)
-
-        Return strFilename
+        Return LibFilename(strVerein, strExt)
     End Function
 
     Public Function LibCheckDir(ByVal strDir As String) As String

@@ -5,7 +5,7 @@ Module libString
     Function LibLeft(sText As String, nLen As Int32) As String
         ' A length beyond the text is clamped: LibLeft("Anna", 10) returns "Anna".
         If nLen > sText.Length Then
-            nLen = CInt(sText.Length)
+            nLen = sText.Length
         End If
         LibLeft = sText.Substring(0, nLen)
     End Function '=== LibLeft ===============================================================
@@ -13,7 +13,7 @@ Module libString
     Function LibRight(sText As String, nLen As Int32) As String
         ' Clamping keeps the start index non-negative: LibRight("Anna", 10) returns "Anna".
         If nLen > sText.Length Then
-            nLen = CInt(sText.Length)
+            nLen = sText.Length
         End If
         LibRight = sText.Substring(sText.Length - nLen)
     End Function '=== LibRight =============================================================
