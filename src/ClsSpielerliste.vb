@@ -56,8 +56,8 @@ Class ClsSpielerliste
 
     Public Sub Add(ByRef Player As ClsXmlSpieler)
         Dim recIdx As Integer = FindRecIdx(Player.RecordId)
-        Dim SpielerNr As New ClsXmlSpieler
-        With SpielerNr
+        Dim objSpieler As New ClsXmlSpieler
+        With objSpieler
             .RecordId = Player.RecordId
             .IsStartPlayer = Player.IsStartPlayer
             .IsSubstitude = Player.IsSubstitude
@@ -74,9 +74,9 @@ Class ClsSpielerliste
         ' An unknown record id appends the copy; a known id puts the copy in place of the entry at
         ' its existing position, so list order is kept.
         If recIdx < 0 Then
-            mListPlayer.Add(SpielerNr)
+            mListPlayer.Add(objSpieler)
         Else
-            mListPlayer(recIdx) = SpielerNr
+            mListPlayer(recIdx) = objSpieler
         End If
     End Sub
 

@@ -52,15 +52,15 @@ L0:
 
     Private Function OpenDocument(ByRef strDocument As String) As Boolean
         Dim strPath As String
-        Dim vwDocs As Word.Documents
+        Dim objDocs As Word.Documents
 
         If Not ConnectWord() Then Return False
 
         strPath = LibAbsPath(strDocument)
-        vwDocs = mAppWord.Documents
+        objDocs = mAppWord.Documents
         ' The field itself is the loop variable. If a document with exactly this full path is
         ' already open in the shared Word instance, it is reused rather than opened a second time.
-        For Each mobjDoc In vwDocs
+        For Each mobjDoc In objDocs
             If mobjDoc.FullName = strPath Then
                 GoTo L0
             End If
@@ -73,13 +73,13 @@ L0:
         Dim blnRtc As Boolean = True
         Try
             If mobjDoc Is Nothing Then
-                mobjDoc = vwDocs.Open(strPath)
+                mobjDoc = objDocs.Open(strPath)
             End If
             mobjDoc.Activate()
         Catch exc As COMException
             blnRtc = False
         End Try
-        ReleaseComObject(vwDocs)
+        ReleaseComObject(objDocs)
 
         ' Bookmarks are taken whenever a document object exists, even if Activate failed. A False
         ' return can therefore still leave mobjDoc and mobjBookmarks set.

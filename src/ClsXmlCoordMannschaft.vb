@@ -93,14 +93,14 @@ Friend Class ClsXmlCoordMannschaft
         If cell Is Nothing Then Return ""
 
         ' -1 marks that no digit was found.
-        Dim strRow As Integer = -1
+        Dim intRow As Integer = -1
         Dim strCol As String = ""
         cell = cell.Trim
 
         If cell.Length > 0 Then
             For n As Integer = 0 To cell.Length - 1
                 If IsNumeric(cell.Substring(n, 1)) Then
-                    strRow = LibCvtToInt(LibRight(cell, cell.Length - n))
+                    intRow = LibCvtToInt(LibRight(cell, cell.Length - n))
                     Exit For
                 End If
                 strCol &= cell.Substring(n, 1)
@@ -108,10 +108,10 @@ Friend Class ClsXmlCoordMannschaft
         End If
         ' Without column letters (such as "12") or without any digit (such as "B") there is no
         ' valid address.
-        If strCol.Length = 0 OrElse strRow < 0 Then Return ""
+        If strCol.Length = 0 OrElse intRow < 0 Then Return ""
 
-        strRow += offset
-        Return strCol & strRow.ToString(CultureInfo.CurrentCulture)
+        intRow += offset
+        Return strCol & intRow.ToString(CultureInfo.CurrentCulture)
     End Function
 
     ''' <summary>

@@ -257,7 +257,7 @@ Friend Class ClsXmlMannschaft
             mobjSpielerliste = New ClsSpielerliste()
             For Each node As XmlNode In objSpielernode
                 With mobjSpielerliste
-                    Dim idx2 As Integer = libXML.XMLgetInt(node, "RECID")
+                    Dim intRecId As Integer = libXML.XMLgetInt(node, "RECID")
                     Dim bolIsStartplayer As Boolean = libXML.XMLgetBoolean(node, "STAMM")
                     Dim bolIsSubstitute As Boolean = libXML.XMLgetBoolean(node, "RESERVE")
                     Dim strTricotNr As String = libXML.XMLgetString(node, "TRIKOTNUMMER")
@@ -268,7 +268,7 @@ Friend Class ClsXmlMannschaft
                     Dim strBirthday As String = libXML.XMLgetString(node, "GEBURTSTAG")
                     Dim strIDnr As String = libXML.XMLgetString(node, "PASSNR")
                     Dim strNotes As String = libXML.XMLgetString(node, "BEMERKUNG")
-                    .LoadPlayer(idx2, bolIsStartplayer, bolIsSubstitute, strTricotNr, strVorname, strNachname,
+                    .LoadPlayer(intRecId, bolIsStartplayer, bolIsSubstitute, strTricotNr, strVorname, strNachname,
                         bolIsCaptain, bolIsKeeper, strBirthday, strIDnr, strNotes)
                 End With
             Next
@@ -321,7 +321,7 @@ Friend Class ClsXmlMannschaft
             mobjSpielerliste = New ClsSpielerliste()
             For Each node As XmlNode In objSpielernode
                 With mobjSpielerliste
-                    Dim idx2 As Integer = libXML.XMLgetInt(node, "RECID")
+                    Dim intRecId As Integer = libXML.XMLgetInt(node, "RECID")
                     Dim bolIsStartplayer As Boolean = libXML.XMLgetBoolean(node, "STAMM")
                     Dim bolIsSubstitute As Boolean = libXML.XMLgetBoolean(node, "RESERVE")
                     Dim strTricotNr As String = libXML.XMLgetString(node, "TRIKOTNUMMER")
@@ -332,7 +332,7 @@ Friend Class ClsXmlMannschaft
                     Dim strBirthday As String = libXML.XMLgetString(node, "GEBURTSTAG")
                     Dim strIDnr As String = libXML.XMLgetString(node, "PASSNR")
                     Dim strNotes As String = libXML.XMLgetString(node, "BEMERKUNG")
-                    .LoadPlayer(idx2, bolIsStartplayer, bolIsSubstitute, strTricotNr, strVorname, strNachname,
+                    .LoadPlayer(intRecId, bolIsStartplayer, bolIsSubstitute, strTricotNr, strVorname, strNachname,
                         bolIsCaptain, bolIsKeeper, strBirthday, strIDnr, strNotes)
                 End With
             Next

@@ -14,26 +14,26 @@ Partial Class MainForm
 
 #Region "Event-Handler"
 	Private Sub Cb_Einst_Filetype_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cb_Einst_Filetype.SelectedIndexChanged
-        Dim fix As FileInfo3
+        Dim fiFilename As FileInfo3
         Dim strNewName As String
 
 		' blnInit is True while rows are being removed, and this handler then does nothing.
 		If Not blnInit Then
-            fix = LibSplitFilename_3(Txt_Einst_Filename.Text.Trim())
+            fiFilename = LibSplitFilename_3(Txt_Einst_Filename.Text.Trim())
 			' Index 0 means Excel; any other index means Word.
 			If Cb_Einst_Filetype.SelectedIndex = EnFileType.C_CB_IDX_EXCEL Then
                 ' The extension is swapped only if it belongs to the other file type. For example,
                 ' "liste.docx" becomes "liste.xlsx", and ".dotx" also matches ".do". Unrelated
                 ' extensions are kept.
-                If fix.strFType.Contains(".do") Then
-                    fix.strFType = ".xlsx"
+                If fiFilename.strFType.Contains(".do") Then
+                    fiFilename.strFType = ".xlsx"
                 End If
 			Else
-                If fix.strFType.Contains(".xl") Then
-                    fix.strFType = ".docx"
+                If fiFilename.strFType.Contains(".xl") Then
+                    fiFilename.strFType = ".docx"
 				End If
 			End If
-            strNewName = LibRelPath(fix)
+            strNewName = LibRelPath(fiFilename)
             ' blnReqNewFile is True, so if the renamed file does not exist, the file dialog opens.
             UpdateFile(strNewName, "", True)
 		End If
@@ -268,13 +268,13 @@ Partial Class MainForm
 
 	Private Sub PrintWithWord()
         Dim objDoc As New ClsWord
-        Dim blnSaveWorkbook As Boolean
+        Dim blnSaveDocument As Boolean
 
 
         ' The document is saved on close only when FillDoc returns True. The special password and
         ' the home club name are passed to CloseDocument.
-        blnSaveWorkbook = objDoc.FillDoc(mXml.Word, mXmlHeim, mXmlGast, Me)
-        objDoc.CloseDocument(blnSaveWorkbook, mobjAll.SpecialPassword(), mXmlHeim.Verein.Name)
+        blnSaveDocument = objDoc.FillDoc(mXml.Word, mXmlHeim, mXmlGast, Me)
+        objDoc.CloseDocument(blnSaveDocument, mobjAll.SpecialPassword(), mXmlHeim.Verein.Name)
     End Sub
 
 #End Region

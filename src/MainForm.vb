@@ -51,11 +51,7 @@ Partial Friend Class MainForm
     Friend WithEvents DgvHCb_IsKeeper As DataGridViewCheckBoxColumn
     Friend WithEvents DgvHTb_Vorname As DataGridViewTextBoxColumn
     Friend WithEvents DgvHTb_Nachname As DataGridViewTextBoxColumn
-    ''' <summary>
-    ''' This one is named DgvHTbCol_Birthday, unlike its DgvHTb_ siblings, so a search or rename
-    ''' that follows the DgvHTb_ pattern misses it.
-    ''' </summary>
-    Friend WithEvents DgvHTbCol_Birthday As DataGridViewTextBoxColumn
+    Friend WithEvents DgvHTb_Birthday As DataGridViewTextBoxColumn
     Friend WithEvents DgvHTb_IDnr As DataGridViewTextBoxColumn
     Friend WithEvents DgvHTb_Notes As DataGridViewTextBoxColumn
 

@@ -147,8 +147,8 @@ L0:   MessageBox.Show("Interner Fehler (Öffnen der Excel-Datei): " & CStr(Err.N
     ''' Die Variablen PrintCell und PrintSheet werden erzeugt, um den Aufruf in den Folgefunktionen zu vereinfachen.
     ''' ActiveWorkbook kann nicht ersetzt werden.</remarks>
     Private Function GetStringValue(ByVal strCell As String) As String
-      Dim mObjRange As Microsoft.Office.Interop.Excel.Range
-      Dim mobjTarget As Microsoft.Office.Interop.Excel.Range
+      Dim objRange As Microsoft.Office.Interop.Excel.Range
+      Dim objTarget As Microsoft.Office.Interop.Excel.Range
 
       ' A blank address returns "" without touching Excel. An empty cell and an Excel error after
       ' its message box also return "".
@@ -156,24 +156,24 @@ L0:   MessageBox.Show("Interner Fehler (Öffnen der Excel-Datei): " & CStr(Err.N
       GetStringValue = ""
       ' DEBUG Werte aus der zu durchsuchenden Zelle auslesen
       On Error GoTo L0
-      LibAssume(mobjActiveSheet IsNot Nothing, "TestCell: mobjActiveSheet ist leer.")
-      mObjRange = mobjActiveSheet.Range(strCell)
-      mobjTarget = mObjRange.MergeArea
+      LibAssume(mobjActiveSheet IsNot Nothing, "GetStringValue: mobjActiveSheet ist leer.")
+      objRange = mobjActiveSheet.Range(strCell)
+      objTarget = objRange.MergeArea
       ' Merged cells keep their value only in the top-left cell, so reads and writes always go
       ' through Cells(1, 1) of the MergeArea. For an unmerged cell the MergeArea is the cell
       ' itself.
-      With mobjTarget.Cells(1, 1)
+      With objTarget.Cells(1, 1)
         If Not (.Value Is Nothing) Then
           If .value.ToString.Length > 0 Then
             GetStringValue = CStr(.value).Trim
           End If
         End If
       End With
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
       Return GetStringValue
 L0:   MessageBox.Show("Interner Fehler (GetStringValue): " & CStr(Err.Number) & " - " & Err.Description,
         "Fehler beim Auslesen der Zelle " & strCell, MessageBoxButtons.OK, MessageBoxIcon.Error)
-      If Not (mobjTarget Is Nothing) Then ReleaseComObject(mobjTarget)
+      If Not (objTarget Is Nothing) Then ReleaseComObject(objTarget)
       GetStringValue = ""
       Exit Function
     End Function
@@ -213,8 +213,8 @@ L0:   MessageBox.Show("Interner Fehler (GetStringValue): " & CStr(Err.Number) & 
     ''' <returns>exit code. Resultatwert enthält Anzahl gefundener Felder (selbstverständlich 0)</returns>
     ''' <remarks>Die global benutzen Variablen werden nicht freigegeben, sondern nur in Form geleert. Siehe FillCell dafür</remarks>
     Private Function TestCell(ByRef strCell As String, ByRef strParam As String, ByRef strTitle As String) As ClsStatusblock
-      Dim mobjRange As Microsoft.Office.Interop.Excel.Range
-      Dim mobjTarget As Microsoft.Office.Interop.Excel.Range
+      Dim objRange As Microsoft.Office.Interop.Excel.Range
+      Dim objTarget As Microsoft.Office.Interop.Excel.Range
       Dim objStatus As New ClsStatusblock
 
       'DEBUG Werte aus den Feldern auslesen
@@ -222,9 +222,9 @@ L0:   MessageBox.Show("Interner Fehler (GetStringValue): " & CStr(Err.Number) & 
 
       On Error GoTo L0
       LibAssume(mobjActiveSheet IsNot Nothing, "TestCell: mobjActiveSheet ist leer.")
-      mobjRange = mobjActiveSheet.Range(strCell)
-      mobjTarget = mobjRange.MergeArea
-      With mobjTarget.Cells(1, 1)
+      objRange = mobjActiveSheet.Range(strCell)
+      objTarget = objRange.MergeArea
+      With objTarget.Cells(1, 1)
         If Not (.Value Is Nothing) Then
           If .value.ToString.Length > 0 Then
             objStatus.ErrCount = 1
@@ -235,14 +235,14 @@ L0:   MessageBox.Show("Interner Fehler (GetStringValue): " & CStr(Err.Number) & 
           End If
         End If
       End With
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
       Return objStatus
 L0:   MessageBox.Show("Interner Fehler (TestCell): " & CStr(Err.Number) & " - " & Err.Description,
         "Fehler beim Prüfen der Zelle " & strCell, MessageBoxButtons.OK, MessageBoxIcon.Error)
       objStatus.ErrCount = 1
       ' A failure inside the check always ends as Abort, so the caller stops all further checks.
       objStatus.Rtc = DialogResult.Abort
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
 
       Return objStatus
     End Function
@@ -255,8 +255,8 @@ L0:   MessageBox.Show("Interner Fehler (TestCell): " & CStr(Err.Number) & " - " 
     ''' <returns>exit code. Resultatwert enthält Anzahl gefundener Felder (selbstverständlich 0)</returns>
     ''' <remarks>Die global benutzen Variablen werden nicht freigegeben, sondern nur in Form geleert. Siehe FillCell dafür</remarks>
     Private Function TestUnderLine(ByRef strCell As String, ByRef strParam As String, ByRef strTitle As String) As ClsStatusblock
-      Dim mobjRange As Microsoft.Office.Interop.Excel.Range
-      Dim mobjTarget As Microsoft.Office.Interop.Excel.Range
+      Dim objRange As Microsoft.Office.Interop.Excel.Range
+      Dim objTarget As Microsoft.Office.Interop.Excel.Range
       Dim objStatus As New ClsStatusblock
       Dim blnUserError As Boolean
 
@@ -266,9 +266,9 @@ L0:   MessageBox.Show("Interner Fehler (TestCell): " & CStr(Err.Number) & " - " 
       On Error GoTo L0
       LibAssume(mobjActiveSheet IsNot Nothing, "TestUnderLine: mobjActiveSheet ist leer.")
       blnUserError = False
-      mobjRange = mobjActiveSheet.Range(strCell)
-      mobjTarget = mobjRange.MergeArea
-      With mobjTarget.Cells(1, 1)
+      objRange = mobjActiveSheet.Range(strCell)
+      objTarget = objRange.MergeArea
+      With objTarget.Cells(1, 1)
         ' blnUserError is True only around the format write. A failure there is reported to the
         ' user as "not allowed", and any failure before it is reported as an internal error.
         blnUserError = True
@@ -277,7 +277,7 @@ L0:   MessageBox.Show("Interner Fehler (TestCell): " & CStr(Err.Number) & " - " 
         .Font.Underline = Microsoft.Office.Interop.Excel.XlUnderlineStyle.xlUnderlineStyleNone
         blnUserError = False
       End With
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
       Return objStatus
 L0:   If blnUserError Then
         objStatus.Rtc = MessageBox.Show("Unterstreichen von " & strParam & " (Zelle " & strCell & ") ist nicht erlaubt.",
@@ -289,7 +289,7 @@ L0:   If blnUserError Then
       objStatus.ErrCount = 1
       ' After either message the status ends as Abort with ErrCount 1, and the caller stops.
       objStatus.Rtc = DialogResult.Abort
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
 
       Return objStatus
     End Function
@@ -302,8 +302,8 @@ L0:   If blnUserError Then
     ''' <returns>exit code. Resultatwert enthält Anzahl gefundener Felder (selbstverständlich 0)</returns>
     ''' <remarks>Die global benutzen Variablen werden nicht freigegeben, sondern nur in Form geleert. Siehe FillCell dafür</remarks>
     Private Function TestBold(ByRef strCell As String, ByRef strParam As String, ByRef strTitle As String) As ClsStatusblock
-      Dim mobjRange As Microsoft.Office.Interop.Excel.Range
-      Dim mobjTarget As Microsoft.Office.Interop.Excel.Range
+      Dim objRange As Microsoft.Office.Interop.Excel.Range
+      Dim objTarget As Microsoft.Office.Interop.Excel.Range
       Dim objStatus As New ClsStatusblock
       Dim blnUserError As Boolean
 
@@ -313,9 +313,9 @@ L0:   If blnUserError Then
       On Error GoTo L0
       LibAssume(mobjActiveSheet IsNot Nothing, "TestBold: mobjActiveSheet ist leer.")
       blnUserError = False
-      mobjRange = mobjActiveSheet.Range(strCell)
-      mobjTarget = mobjRange.MergeArea
-      With mobjTarget.Cells(1, 1)
+      objRange = mobjActiveSheet.Range(strCell)
+      objTarget = objRange.MergeArea
+      With objTarget.Cells(1, 1)
         blnUserError = True
         ' The probe sets the cell to bold, then gives it back its own format.
         Dim blnBold As Boolean = .Font.Bold
@@ -323,7 +323,7 @@ L0:   If blnUserError Then
         .Font.Bold = blnBold
         blnUserError = False
       End With
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
       Return objStatus
 L0:   If blnUserError Then
         objStatus.Rtc = MessageBox.Show("Fettschrift von " & strParam & " (Zelle " & strCell & ") ist nicht erlaubt.",
@@ -335,7 +335,7 @@ L0:   If blnUserError Then
       objStatus.ErrCount = 1
       ' After either message the status ends as Abort with ErrCount 1, and the caller stops.
       objStatus.Rtc = DialogResult.Abort
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
 
       Return objStatus
     End Function
@@ -350,8 +350,8 @@ L0:   If blnUserError Then
     Private Function TestCircle(ByRef strCell As String, ByRef strParam As String, ByRef strTitle As String) As ClsStatusblock
       Dim objShapes As Microsoft.Office.Interop.Excel.Shapes
       Dim shpCircle As Microsoft.Office.Interop.Excel.Shape
-      Dim mobjRange As Microsoft.Office.Interop.Excel.Range
-      Dim mobjTarget As Microsoft.Office.Interop.Excel.Range
+      Dim objRange As Microsoft.Office.Interop.Excel.Range
+      Dim objTarget As Microsoft.Office.Interop.Excel.Range
       Dim objStatus As New ClsStatusblock
       Dim blnUserError As Boolean
 
@@ -359,33 +359,32 @@ L0:   If blnUserError Then
       If strCell Is Nothing OrElse strCell.Trim.Length = 0 Then Return objStatus
 
       On Error GoTo L0
-      LibAssume(mobjActiveSheet IsNot Nothing, "DrawCirle: mobjActiveSheet ist leer.")
+      LibAssume(mobjActiveSheet IsNot Nothing, "TestCircle: mobjActiveSheet ist leer.")
       blnUserError = False
-      mobjRange = mobjActiveSheet.Range(strCell)
-      mobjTarget = mobjRange.MergeArea
-      With mobjTarget
-        Dim lngOffsetX As Single = .Width * 0.1
-        Dim lngOffsetY As Single = .Height * 0.1
-        Dim lngShapeX As Single = .Left - lngOffsetX
-        Dim lngShapeY As Single = .Top - lngOffsetY
-        Dim lngShapeWidth As Single = .Height + 2 * lngOffsetY
-        Dim lngShapeHeight As Single = .Width + 2 * lngOffsetX
+      objRange = mobjActiveSheet.Range(strCell)
+      objTarget = objRange.MergeArea
+      With objTarget
+        Dim sngOffsetX As Single = .Width * 0.1
+        Dim sngOffsetY As Single = .Height * 0.1
+        Dim sngShapeX As Single = .Left - sngOffsetX
+        Dim sngShapeY As Single = .Top - sngOffsetY
+        Dim sngShapeWidth As Single = .Width + 2 * sngOffsetX
+        Dim sngShapeHeight As Single = .Height + 2 * sngOffsetY
 
         ' The probe draws a real oval on the sheet and deletes it again.
         blnUserError = True
         objShapes = mobjActiveSheet.Shapes
-        ' AddShape takes Left, Top, Width, Height, so lngShapeHeight goes in as the width and
-        ' lngShapeWidth as the height. The oval ends up 20% wider and 20% taller than the merged
-        ' area. Example: a cell 50 wide and 15 high at (100, 200) gives an oval at (95, 198.5), 60
-        ' wide and 18 high.
-        shpCircle = objShapes.AddShape(Microsoft.Office.Core.MsoAutoShapeType.msoShapeOval, lngShapeX, lngShapeY, lngShapeHeight, lngShapeWidth)
+        ' AddShape takes Left, Top, Width, Height. The oval ends up 20% wider and 20% taller than
+        ' the merged area. Example: a cell 50 wide and 15 high at (100, 200) gives an oval at
+        ' (95, 198.5), 60 wide and 18 high.
+        shpCircle = objShapes.AddShape(Microsoft.Office.Core.MsoAutoShapeType.msoShapeOval, sngShapeX, sngShapeY, sngShapeWidth, sngShapeHeight)
         shpCircle.Fill.Visible = Microsoft.Office.Core.MsoTriState.msoFalse
         shpCircle.Delete()
         blnUserError = False
       End With
       ReleaseComObject(shpCircle)
       ReleaseComObject(objShapes)
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
       Return objStatus
 L0:   If blnUserError Then
         objStatus.Rtc = MessageBox.Show("Einkreisen von " & strParam & " (Zelle " & strCell & ") ist nicht erlaubt.",
@@ -396,7 +395,7 @@ L0:   If blnUserError Then
       End If
       If Not (shpCircle Is Nothing) Then ReleaseComObject(shpCircle)
       If Not (objShapes Is Nothing) Then ReleaseComObject(objShapes)
-      If Not (mobjTarget Is Nothing) Then ReleaseComObject(mobjTarget)
+      If Not (objTarget Is Nothing) Then ReleaseComObject(objTarget)
       ' After either message the status ends as Abort with ErrCount 1, and the caller stops.
       objStatus.ErrCount = 1
       objStatus.Rtc = DialogResult.Abort
@@ -410,17 +409,17 @@ L0:   If blnUserError Then
     ''' <param name="strCell">Cell-Adresse von Excel</param>
     ''' <returns>Erfolg der Operation</returns>
     Private Function ClearCell(ByRef strCell As String) As Boolean
-      Dim mobjRange As Microsoft.Office.Interop.Excel.Range
-      Dim mobjTarget As Microsoft.Office.Interop.Excel.Range
+      Dim objRange As Microsoft.Office.Interop.Excel.Range
+      Dim objTarget As Microsoft.Office.Interop.Excel.Range
 
       ' strCell must not be Nothing. Only a blank address is skipped as success.
       If strCell.Trim.Length = 0 Then Return True
       On Error GoTo L0
       ClearCell = True
-      LibAssume(mobjActiveSheet IsNot Nothing, "TestCell: mobjActiveSheet ist leer.")
-      mobjRange = mobjActiveSheet.Range(strCell)
-      mobjTarget = mobjRange.MergeArea
-      With mobjTarget.Cells(1, 1)
+      LibAssume(mobjActiveSheet IsNot Nothing, "ClearCell: mobjActiveSheet ist leer.")
+      objRange = mobjActiveSheet.Range(strCell)
+      objTarget = objRange.MergeArea
+      With objTarget.Cells(1, 1)
         ' A non-empty cell is never cleared. It is reported and the method returns False, so the
         ' caller stops before filling the form.
         If Not (.value Is Nothing) AndAlso .value.ToString.Length > 0 Then
@@ -431,12 +430,12 @@ L0:   If blnUserError Then
           .Value = ""
         End If
       End With
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
       Exit Function
 L0:   Dim strErr As String = CStr(Err.Number) & " - " & Err.Description
       MessageBox.Show("Interner Fehler (clearCell): " & strErr, "Fehler beim Initialiseren der Zelle " & strCell,
         MessageBoxButtons.OK, MessageBoxIcon.Error)
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
       Return False
     End Function
 
@@ -451,17 +450,17 @@ L0:   Dim strErr As String = CStr(Err.Number) & " - " & Err.Description
     ''' <remarks>Achtung: PrintCell und PrintSheet werden nicht gekapselt</remarks>
     Private Function FillCell(ByRef strCell As String, ByRef strValue As String, Optional ByVal underlined As Boolean = False,
                           Optional ByVal bold As Boolean = False, Optional ByRef strSep As String = Nothing) As Boolean
-      Dim mobjRange As Microsoft.Office.Interop.Excel.Range
-      Dim mobjTarget As Microsoft.Office.Interop.Excel.Range
+      Dim objRange As Microsoft.Office.Interop.Excel.Range
+      Dim objTarget As Microsoft.Office.Interop.Excel.Range
 
       ' strCell must not be Nothing. A blank address means the field is not on the form and counts
       ' as success.
       If strCell.Trim.Length = 0 Then Return True
       On Error GoTo L0
       LibAssume(mobjActiveSheet IsNot Nothing, "FillCell: mobjActiveSheet ist leer.")
-      mobjRange = mobjActiveSheet.Range(strCell)
-      mobjTarget = mobjRange.MergeArea
-      With mobjTarget.Cells(1, 1)
+      objRange = mobjActiveSheet.Range(strCell)
+      objTarget = objRange.MergeArea
+      With objTarget.Cells(1, 1)
         ' There are three cases. A cell with no value is written. A non-empty cell is an error
         ' unless strSep is given, in which case the value is appended after the separator. A cell
         ' holding an empty string is overwritten.
@@ -471,7 +470,7 @@ L0:   Dim strErr As String = CStr(Err.Number) & " - " & Err.Description
           If strSep Is Nothing Then
             MessageBox.Show("Zelle '" & strCell & "' ist nicht leer.", "Parametrierfehler",
                   MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            ReleaseComObject(mobjTarget)
+            ReleaseComObject(objTarget)
             Return False
           Else
             ' Example: the cell holds " 3000 ", strSep is " " and strValue is "Bern ", so the cell
@@ -489,11 +488,11 @@ L0:   Dim strErr As String = CStr(Err.Number) & " - " & Err.Description
           .Font.Underline = Microsoft.Office.Interop.Excel.XlUnderlineStyle.xlUnderlineStyleSingle
         End If
       End With
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
       Return True
 L0:   MessageBox.Show("Fehler beim Füllen der Zelle " & strCell & ": " & CStr(Err.Number) & " - " & Err.Description,
              "Problem mit Excel-Datei", MessageBoxButtons.OK, MessageBoxIcon.Error)
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
       Return False
     End Function
 
@@ -502,44 +501,43 @@ L0:   MessageBox.Show("Fehler beim Füllen der Zelle " & strCell & ": " & CStr(E
     ''' </summary>
     ''' <param name="strCell">Cell-Adresse von Excel</param>
     ''' <remarks>Ich weiss nicht, weshalb die y-Achse spiegelverkehrt erscheint.</remarks>
-    Private Function DrawCirle(ByVal strCell As String) As Boolean
+    Private Function DrawCircle(ByVal strCell As String) As Boolean
       Dim objShapes As Microsoft.Office.Interop.Excel.Shapes
       Dim shpCircle As Microsoft.Office.Interop.Excel.Shape
-      Dim mobjRange As Microsoft.Office.Interop.Excel.Range
-      Dim mobjTarget As Microsoft.Office.Interop.Excel.Range
+      Dim objRange As Microsoft.Office.Interop.Excel.Range
+      Dim objTarget As Microsoft.Office.Interop.Excel.Range
 
       ' A blank address means no circle is configured and counts as success.
       If strCell.Trim.Length = 0 Then Return True
       On Error GoTo L0
-      LibAssume(mobjActiveSheet IsNot Nothing, "DrawCirle: mobjActiveSheet ist leer.")
-      mobjRange = mobjActiveSheet.Range(strCell)
-      mobjTarget = mobjRange.MergeArea
-      With mobjTarget
-        Dim lngOffsetX As Single = .Width * 0.1
-        Dim lngOffsetY As Single = .Height * 0.1
-        Dim lngShapeX As Single = .Left - lngOffsetX
-        Dim lngShapeY As Single = .Top - lngOffsetY
-        Dim lngShapeWidth As Single = .Height + 2 * lngOffsetY
-        Dim lngShapeHeight As Single = .Width + 2 * lngOffsetX
+      LibAssume(mobjActiveSheet IsNot Nothing, "DrawCircle: mobjActiveSheet ist leer.")
+      objRange = mobjActiveSheet.Range(strCell)
+      objTarget = objRange.MergeArea
+      With objTarget
+        Dim sngOffsetX As Single = .Width * 0.1
+        Dim sngOffsetY As Single = .Height * 0.1
+        Dim sngShapeX As Single = .Left - sngOffsetX
+        Dim sngShapeY As Single = .Top - sngOffsetY
+        Dim sngShapeWidth As Single = .Width + 2 * sngOffsetX
+        Dim sngShapeHeight As Single = .Height + 2 * sngOffsetY
 
         objShapes = mobjActiveSheet.Shapes
-        ' Same geometry as in TestCircle: lngShapeHeight (cell width plus 20%) is the width
-        ' argument, and lngShapeWidth (cell height plus 20%) is the height argument. The oval
+        ' Same geometry as in TestCircle: the cell's width and height plus 20%. The oval
         ' reaches 10% past every edge, so IsCircled finds it again because its box encloses the
         ' merged area.
-        shpCircle = objShapes.AddShape(Microsoft.Office.Core.MsoAutoShapeType.msoShapeOval, lngShapeX, lngShapeY, lngShapeHeight, lngShapeWidth)
+        shpCircle = objShapes.AddShape(Microsoft.Office.Core.MsoAutoShapeType.msoShapeOval, sngShapeX, sngShapeY, sngShapeWidth, sngShapeHeight)
         shpCircle.Fill.Visible = Microsoft.Office.Core.MsoTriState.msoFalse
       End With
       ReleaseComObject(shpCircle)
       ReleaseComObject(objShapes)
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
       Return True
 L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
               "Fehler beim Zeichnen des Kreises in der Zelle " & strCell,
               MessageBoxButtons.OK, MessageBoxIcon.Error)
       If Not (shpCircle Is Nothing) Then ReleaseComObject(shpCircle)
       If Not (objShapes Is Nothing) Then ReleaseComObject(objShapes)
-      If Not (mobjTarget Is Nothing) Then ReleaseComObject(mobjTarget)
+      If Not (objTarget Is Nothing) Then ReleaseComObject(objTarget)
       Return False
     End Function
 
@@ -552,17 +550,17 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
     Private Function IsCircled(ByVal strCell As String) As Boolean
       Dim objShapes As Microsoft.Office.Interop.Excel.Shapes
       Dim shpTemp As Microsoft.Office.Interop.Excel.Shape
-      Dim mobjRange As Microsoft.Office.Interop.Excel.Range
-      Dim mobjTarget As Microsoft.Office.Interop.Excel.Range
+      Dim objRange As Microsoft.Office.Interop.Excel.Range
+      Dim objTarget As Microsoft.Office.Interop.Excel.Range
       Dim blnIsCircled As Boolean
 
       If strCell.Trim.Length = 0 Then Return False
       On Error GoTo L0
       blnIsCircled = False
-      mobjRange = mobjActiveSheet.Range(strCell)
-      mobjTarget = mobjRange.MergeArea
+      objRange = mobjActiveSheet.Range(strCell)
+      objTarget = objRange.MergeArea
       Dim l As Single, t As Single, r As Single, b As Single
-      With mobjTarget
+      With objTarget
         l = CSng(.Left)
         r = CSng(.Left + .Width)
         t = CSng(.Top)
@@ -589,20 +587,20 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
       Next
       If Not (shpTemp Is Nothing) Then ReleaseComObject(shpTemp)
       ReleaseComObject(objShapes)
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
       Return blnIsCircled
 L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
               "Fehler bei Kreisprüfung in der Zelle " & strCell,
               MessageBoxButtons.OK, MessageBoxIcon.Error)
       If Not (shpTemp Is Nothing) Then ReleaseComObject(shpTemp)
       If Not (objShapes Is Nothing) Then ReleaseComObject(objShapes)
-      If Not (mobjTarget Is Nothing) Then ReleaseComObject(mobjTarget)
+      If Not (objTarget Is Nothing) Then ReleaseComObject(objTarget)
       Return False
     End Function
 
     Private Function IsUnderLined(ByRef strCell As String) As Boolean
-      Dim mobjRange As Microsoft.Office.Interop.Excel.Range
-      Dim mobjTarget As Microsoft.Office.Interop.Excel.Range
+      Dim objRange As Microsoft.Office.Interop.Excel.Range
+      Dim objTarget As Microsoft.Office.Interop.Excel.Range
       Dim blnTemp As Boolean
       Dim bytTemp As Microsoft.Office.Interop.Excel.XlUnderlineStyle
 
@@ -611,10 +609,10 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
 
       LibAssume(mobjActiveSheet IsNot Nothing, "IsUnderLined: mobjActiveSheet ist leer.")
 
-      mobjRange = mobjActiveSheet.Range(strCell)
-      mobjTarget = mobjRange.MergeArea
+      objRange = mobjActiveSheet.Range(strCell)
+      objTarget = objRange.MergeArea
       blnTemp = False
-      With mobjTarget.Cells(1, 1)
+      With objTarget.Cells(1, 1)
         ' Only the first cell of the merged area is looked at. An empty cell never counts as
         ' underlined.
         bytTemp = CType(.font.underline, Microsoft.Office.Interop.Excel.XlUnderlineStyle)
@@ -622,7 +620,7 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
           blnTemp = True
         End If
       End With
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
       Return blnTemp
     End Function
 
@@ -630,24 +628,24 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
 
 
     Private Function IsBold(ByRef strCell As String) As Boolean
-      Dim mobjRange As Microsoft.Office.Interop.Excel.Range
-      Dim mobjTarget As Microsoft.Office.Interop.Excel.Range
+      Dim objRange As Microsoft.Office.Interop.Excel.Range
+      Dim objTarget As Microsoft.Office.Interop.Excel.Range
       Dim blnTemp As Boolean
 
       If strCell Is Nothing OrElse strCell.Trim.Length = 0 Then Return False
 
       LibAssume(mobjActiveSheet IsNot Nothing, "IsBold: mobjActiveSheet ist leer.")
 
-      mobjRange = mobjActiveSheet.Range(strCell)
-      mobjTarget = mobjRange.MergeArea
+      objRange = mobjActiveSheet.Range(strCell)
+      objTarget = objRange.MergeArea
       blnTemp = False
-      With mobjTarget.Cells(1, 1)
+      With objTarget.Cells(1, 1)
         ' An empty cell never counts as bold. A COM error goes to the caller.
         If Not (.value Is Nothing) AndAlso CBool(.font.bold) Then
           blnTemp = True
         End If
       End With
-      ReleaseComObject(mobjTarget)
+      ReleaseComObject(objTarget)
       Return blnTemp
     End Function
 
@@ -915,7 +913,7 @@ L0:   MessageBox.Show("Fehler: " & CStr(Err.Number) & " - " & Err.Description,
         End If
         If Not FillCell(.TricotNr, dataSpieler.MaskedTricotNumber(True, markCaptain, markGoalie), bold:=blnBold) Then Return False
         If blnCircled Then
-          If Not DrawCirle(coordSpieler.TricotNr) Then Return False
+          If Not DrawCircle(coordSpieler.TricotNr) Then Return False
         End If
         If Not FillCell(.Name, dataSpieler.Name(nameNotation, markGoalie), blnUnderline, blnBold) Then Return False
         If Not FillCell(.Birthday, dataSpieler.Birthday) Then Return False

@@ -9,10 +9,10 @@ Module libPaths
     ''' input must contain one.
     ''' </summary>
     Public Function LibRootDirName(ByRef strFullName As String) As String
-        Dim firstindex As Integer
+        Dim intLastIndex As Integer
 
-        firstindex = strFullName.LastIndexOf(Path.DirectorySeparatorChar)
-        Return strFullName.Substring(0, firstindex)
+        intLastIndex = strFullName.LastIndexOf(Path.DirectorySeparatorChar)
+        Return strFullName.Substring(0, intLastIndex)
     End Function
 
     Public Function LibDir(strFilePath As String) As String
